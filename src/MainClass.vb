@@ -143,6 +143,40 @@ Public Class MainClass
         dsTables.Dispose()
     End Function
 
+    ' 带参数执行SQL语句：values 按位置绑定到 SQL 中的 ?
+    Public Function boolExecuteSql(ByVal strSql As String, ByVal ParamArray values() As Object) As Boolean
+        Dim oCmd As OleDbCommand = NewCommand(strSql, values)
+        oCmd.ExecuteNonQuery()
+        oCmd.Dispose()
+        Return True
+    End Function
+
+    ' 带参数获取数据表：values 按位置绑定到 SQL 中的 ?
+    Public Function GetTableBySql(ByVal strSql As String, ByVal ParamArray values() As Object) As DataTable
+        Dim oCmd As OleDbCommand = NewCommand(strSql, values)
+        Dim Adapter As OleDbDataAdapter = New OleDbDataAdapter(oCmd)
+        Dim dsTables As DataSet = New DataSet
+        Adapter.Fill(dsTables, "List")
+        GetTableBySql = DirectCast(dsTables.Tables("List"), DataTable)
+        oCmd.Dispose()
+        Adapter.Dispose()
+        dsTables.Dispose()
+    End Function
+
+    ' OLE DB binds parameters by position, so they are added in the order of the values.
+    Private Function NewCommand(ByVal strSql As String, ByVal values() As Object) As OleDbCommand
+        Dim oCmd As OleDbCommand = New OleDbCommand(strSql, oConnection)
+        For i As Integer = 0 To values.Length - 1
+            If TypeOf values(i) Is String Then
+                oCmd.Parameters.Add(New OleDbParameter("p" & i, OleDbType.VarChar))
+            Else
+                oCmd.Parameters.Add(New OleDbParameter("p" & i, OleDbType.Integer))
+            End If
+            oCmd.Parameters("p" & i).Value = values(i)
+        Next
+        Return oCmd
+    End Function
+
     Public Function strRandomString() As String
         ' Parts are joined without zero padding, so lengths vary and values can repeat: month 1
         ' day 12 and month 11 day 2 both give "112". Now is read seven times, so the parts can

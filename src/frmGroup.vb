@@ -371,6 +371,7 @@ Public Class frmGroup
                 ListBox2.ValueMember = "Id"
 
                 If ListBox2.Items.Count > 0 Then
+                    ListBox2.SelectedIndex = 0
                     intBook = ListBox2.SelectedIndex
                     BookId = CStr(ListBox2.SelectedValue)
 
@@ -381,6 +382,7 @@ Public Class frmGroup
 
 
                     If ListBox3.Items.Count > 0 Then
+                        ListBox3.SelectedIndex = 0
                         intUnit = ListBox3.SelectedIndex
                         UnitId = CStr(ListBox3.SelectedValue)
 
@@ -686,6 +688,7 @@ Public Class frmGroup
                 ListBox3.ValueMember = "Id"
 
                 If ListBox3.Items.Count > 0 Then
+                    ListBox3.SelectedIndex = 0
                     intUnit = ListBox3.SelectedIndex
                     UnitId = CStr(ListBox3.SelectedValue)
 

@@ -73,6 +73,7 @@ Partial Class frmMain_lesson
         '
         Me.ListBox1.Location = New System.Drawing.Point(360, 8)
         Me.ListBox1.Name = "ListBox1"
+        Me.ListBox1.SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
         Me.ListBox1.Size = New System.Drawing.Size(304, 147)
         Me.ListBox1.TabIndex = 3
         '

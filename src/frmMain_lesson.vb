@@ -190,7 +190,7 @@ Public Class frmMain_lesson
             End If
             For i As Integer = 0 To ListBox1.Items.Count - 1
                 ' The lookup prevents a second link row for the same unit and lesson.
-                If [myClass].GetSingleField("Select Id from 单元课程 where 单元=" & strUnitId & " and 课程=" & ListBox1.SelectedValue) = "" Then
+                If [myClass].GetSingleField("Select Id from 单元课程 where 单元=" & strUnitId & " and 课程=" & ListBox1.Items(i)("Id")) = "" Then
                     ' The new lesson goes after the current last one. A non-numeric result,
                     ' meaning an empty unit, starts the order at 1.
                     strOrder = [myClass].GetSingleField("Select top 1 顺序 from 单元课程 where 单元=" & strUnitId & " Order by 顺序 Desc")
@@ -199,7 +199,7 @@ Public Class frmMain_lesson
                     Else
                         strOrder = "1"
                     End If
-                    [myClass].boolExecuteSql("Insert into 单元课程(单元, 课程, 顺序) Values(" & strUnitId & ", " & ListBox1.SelectedValue & ", " & strOrder & ")")
+                    [myClass].boolExecuteSql("Insert into 单元课程(单元, 课程, 顺序) Values(" & strUnitId & ", " & ListBox1.Items(i)("Id") & ", " & strOrder & ")")
                 End If
             Next
             [myClass].CloseDb()
@@ -538,7 +538,22 @@ Public Class frmMain_lesson
     End Sub
 
     Private Sub Button_batDelete_Click(sender As Object, e As EventArgs) Handles Button_batDelete.Click
-
+        If ListBox1.SelectedIndices.Count = 0 Then
+            MessageBox.Show("请选择要删除的课程。")
+            Exit Sub
+        End If
+        If MessageBox.Show("确实要删除吗？", "警告", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2, MessageBoxOptions.DefaultDesktopOnly) <> Windows.Forms.DialogResult.Yes Then Exit Sub
+        Dim [myClass] As New MainClass
+        [myClass].ConnectDb()
+        For Each row As DataRowView In ListBox1.SelectedItems
+            [myClass].boolExecuteSql("Delete from 课程 where Id=?", row("Id"))
+        Next
+        ListBox1.DataSource = [myClass].GetTableBySql("Select * from 课程 Order by Id desc")
+        ListBox1.DisplayMember = "名称"
+        ListBox1.ValueMember = "Id"
+        [myClass].CloseDb()
+        PictureBox1.Image = Nothing
+        Call InitializeTree()
     End Sub
 
     ''' <summary>
