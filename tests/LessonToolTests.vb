@@ -85,6 +85,7 @@ Public Class LessonToolTests
 
         f.listLesson.SelectedIndex = 0
         FileToPick = IO.Path.Combine(IO.Path.GetTempPath(), "lesson.txt")
+        IO.File.Delete(FileToPick)
         Click(f.btnExport)
         Assert.Equal("导出成功。", Messages.Last)
         Assert.Equal({"Lesson A", "Hello" & vbTab & "你好" & vbTab & "greeting", "Bye" & vbTab & "再见" & vbTab}, IO.File.ReadAllLines(FileToPick, System.Text.Encoding.UTF8))
