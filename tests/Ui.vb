@@ -37,6 +37,13 @@ Friend Module Ui
                 Messages.Add(Field(f, "msgbox_text"))
                 f.DialogResult = If(Field(f, "msgbox_buttons") = MessageBoxButtons.YesNo, Answer, DialogResult.OK)
             ElseIf f.GetType.Name = "DialogForm" Then
+                ' Mono's file dialog makes thumbnails on a thread that deadlocks with a close while
+                ' it waits for this one: it is told to stop, and the file is picked a tick later.
+                Dim creator As Object = Field(f.Controls.Cast(Of Control).First(Function(c) c.GetType.Name = "MWFFileView"), "thumbCreator")
+                If creator IsNot Nothing AndAlso Not Field(creator, "stopped") Then
+                    creator.GetType.GetField("stopped", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(creator, True)
+                    Continue For
+                End If
                 f.Controls.OfType(Of ComboBox).First(Function(c) c.GetType Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown).Text = FileToPick
                 Click(f.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open"))
             End If
