@@ -105,16 +105,16 @@ Public Class MainClass
     End Function
 
     ' 通过OleDbCommand执行SQL语句
-    Public Function boolExecuteSql(ByVal strSql As String) As Boolean
-        Dim oCmd As OleDbCommand = New OleDbCommand(strSql, oConnection)
+    Public Function boolExecuteSql(ByVal strSql As String, ByVal ParamArray values() As Object) As Boolean
+        Dim oCmd As OleDbCommand = NewCommand(strSql, values)
         ' Nothing is caught here, so True means the statement ran; errors reach the caller.
         oCmd.ExecuteNonQuery()
         Return True
     End Function
 
     ' 通过数据适配器和DataSet，完全获取数据源
-    Public Function GetTableBySql(ByVal strSql As String) As DataTable
-        Dim oCmd As OleDbCommand = New OleDbCommand(strSql, oConnection)
+    Public Function GetTableBySql(ByVal strSql As String, ByVal ParamArray values() As Object) As DataTable
+        Dim oCmd As OleDbCommand = NewCommand(strSql, values)
         Dim Adapter As OleDbDataAdapter = New OleDbDataAdapter(oCmd)
         Dim dsTables As DataSet = New DataSet
         Adapter.Fill(dsTables, "List")
@@ -143,27 +143,7 @@ Public Class MainClass
         dsTables.Dispose()
     End Function
 
-    ' 带参数执行SQL语句：values 按位置绑定到 SQL 中的 ?
-    Public Function boolExecuteSql(ByVal strSql As String, ByVal ParamArray values() As Object) As Boolean
-        Dim oCmd As OleDbCommand = NewCommand(strSql, values)
-        oCmd.ExecuteNonQuery()
-        oCmd.Dispose()
-        Return True
-    End Function
-
-    ' 带参数获取数据表：values 按位置绑定到 SQL 中的 ?
-    Public Function GetTableBySql(ByVal strSql As String, ByVal ParamArray values() As Object) As DataTable
-        Dim oCmd As OleDbCommand = NewCommand(strSql, values)
-        Dim Adapter As OleDbDataAdapter = New OleDbDataAdapter(oCmd)
-        Dim dsTables As DataSet = New DataSet
-        Adapter.Fill(dsTables, "List")
-        GetTableBySql = DirectCast(dsTables.Tables("List"), DataTable)
-        oCmd.Dispose()
-        Adapter.Dispose()
-        dsTables.Dispose()
-    End Function
-
-    ' OLE DB binds parameters by position, so they are added in the order of the values.
+    ' values 按位置绑定到 SQL 中的 ?：OLE DB binds parameters by position, not by name.
     Private Function NewCommand(ByVal strSql As String, ByVal values() As Object) As OleDbCommand
         Dim oCmd As OleDbCommand = New OleDbCommand(strSql, oConnection)
         For i As Integer = 0 To values.Length - 1

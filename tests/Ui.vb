@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' The screens share one display and one database: tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 

@@ -2,7 +2,6 @@
 ' It holds only the members that the program calls and hands the SQL on to SQLite through
 ' Mono.Data.Sqlite. The classes stand in the global namespace, so MainClass's
 ' "Imports System.Data.OleDb" finds them first.
-Imports System.Text.RegularExpressions
 
 Public Enum OleDbType
     VarChar
