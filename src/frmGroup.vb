@@ -133,7 +133,7 @@ Public Class frmGroup
 
             ' The new row has the highest 顺序, so it is last in the reloaded list.
             ListBox1.SelectedIndex = ListBox1.Items.Count - 1
-            intType = ListBox1.SelectedValue
+            intType = ListBox1.SelectedIndex
 
             TextBox1.Text = ""
 
@@ -199,7 +199,7 @@ Public Class frmGroup
 
             If ListBox1.Items.Count > 0 Then
                 ListBox1.SelectedIndex = ListBox1.Items.Count - 1
-                intType = ListBox1.SelectedValue
+                intType = ListBox1.SelectedIndex
             Else
                 intType = -1
             End If
@@ -424,9 +424,9 @@ Public Class frmGroup
 
             db.ConnectDb()
 
-            ' The highest 顺序 in the whole 课本 table, plus one, becomes the new book's number. An
-            ' empty result starts at 1.
-            SerialNumber = db.GetSingleField("Select top 1 顺序 from 课本 Order by 顺序 desc")
+            ' The highest 顺序 among the selected type's books, plus one, becomes the new book's number.
+            ' An empty result starts at 1.
+            SerialNumber = db.GetSingleField("Select top 1 顺序 from 课本 where 教材类型=" & ListBox1.SelectedValue & " Order by 顺序 desc")
 
             If SerialNumber = "" Then
                 SerialNumber = 1
@@ -494,7 +494,7 @@ Public Class frmGroup
             strSerialNumber = dt.Rows(0)("顺序").ToString
             ConverName = dt.Rows(0)("封面").ToString
 
-            db.boolExecuteSql("Update 课本 Set 顺序=顺序-1 where 顺序>" + strSerialNumber)
+            db.boolExecuteSql("Update 课本 Set 顺序=顺序-1 where 顺序>" + strSerialNumber + " and 教材类型=" & ListBox1.SelectedValue)
             db.boolExecuteSql("Delete from 课本 where Id=" & ListBox2.SelectedValue)
 
             Try
@@ -532,7 +532,7 @@ Public Class frmGroup
             db.ConnectDb()
 
             SerialNumber = db.GetSingleField("Select 顺序 from 课本 where Id=" & ListBox2.SelectedValue)
-            db.boolExecuteSql("Update 课本 Set 顺序=顺序+1 where 顺序<" + SerialNumber)
+            db.boolExecuteSql("Update 课本 Set 顺序=顺序+1 where 顺序<" + SerialNumber + " and 教材类型=" & ListBox1.SelectedValue)
             db.boolExecuteSql("Update 课本 Set 顺序=1 where Id=" & ListBox2.SelectedValue)
 
             ListBox2.DataSource = db.GetTableBySql("Select * from 课本 where 教材类型=" & ListBox1.SelectedValue & " Order by 顺序")
@@ -559,7 +559,7 @@ Public Class frmGroup
 
             ' Neighbour first, as in Button3_Click. Once the selected row took n-1, the 顺序=n-1
             ' lookup would match it too.
-            db.boolExecuteSql("Update 课本 Set 顺序=顺序+1 where 顺序=" + (Convert.ToInt32(SerialNumber) - 1).ToString)
+            db.boolExecuteSql("Update 课本 Set 顺序=顺序+1 where 顺序=" + (Convert.ToInt32(SerialNumber) - 1).ToString + " and 教材类型=" & ListBox1.SelectedValue)
             db.boolExecuteSql("Update 课本 Set 顺序=顺序-1 where Id=" & ListBox2.SelectedValue)
 
             ListBox2.DataSource = db.GetTableBySql("Select * from 课本 where 教材类型=" & ListBox1.SelectedValue & " Order by 顺序")
@@ -588,7 +588,7 @@ Public Class frmGroup
 
             ' Neighbour first, as in Button4_Click, so the 顺序=n+1 lookup matches only the row
             ' below.
-            db.boolExecuteSql("Update 课本 Set 顺序=顺序-1 where 顺序=" + (Convert.ToInt32(SerialNumber) + 1).ToString)
+            db.boolExecuteSql("Update 课本 Set 顺序=顺序-1 where 顺序=" + (Convert.ToInt32(SerialNumber) + 1).ToString + " and 教材类型=" & ListBox1.SelectedValue)
             db.boolExecuteSql("Update 课本 Set 顺序=顺序+1 where Id=" & ListBox2.SelectedValue)
 
             ListBox2.DataSource = db.GetTableBySql("Select * from 课本 where 教材类型=" & ListBox1.SelectedValue & " Order by 顺序")
@@ -613,7 +613,7 @@ Public Class frmGroup
 
             SerialNumber = db.GetSingleField("Select 顺序 from 课本 where Id=" & ListBox2.SelectedValue)
 
-            db.boolExecuteSql("Update 课本 Set 顺序=顺序-1 where 顺序>" + SerialNumber)
+            db.boolExecuteSql("Update 课本 Set 顺序=顺序-1 where 顺序>" + SerialNumber + " and 教材类型=" & ListBox1.SelectedValue)
             ' The selected book takes the number of books listed for this type as its 顺序.
             db.boolExecuteSql("Update 课本 Set 顺序=" + ListBox2.Items.Count.ToString + " where Id=" & ListBox2.SelectedValue)
 

@@ -68,15 +68,58 @@ Public Class GroupTests
         Pick(f.ListBox1, "D")
         Click(f.Button4)
         Assert.Equal("B,D,A,C", Column("Select 名称 from 教材类型 Order by 顺序"))
-        Pick(f.ListBox1, "B")
+        Pick(f.ListBox1, "D")
         Click(f.Button5)
-        Assert.Equal("D,A,C,B", Column("Select 名称 from 教材类型 Order by 顺序"))
+        Assert.Equal("B,A,C,D", Column("Select 名称 from 教材类型 Order by 顺序"))
         Pick(f.ListBox1, "A")
         f.TextBox1.Text = "AA"
         Click(f.Button6)
         Click(f.Button21)
-        Assert.Equal("D,C,B", Column("Select 名称 from 教材类型 Order by 顺序"))
+        Assert.Equal("B,C,D", Column("Select 名称 from 教材类型 Order by 顺序"))
         Assert.Equal("1,2,3", Column("Select 顺序 from 教材类型 Order by 顺序"))
+
+        ' A delete or an add leaves the last type selected, and a rename goes to it.
+        f.TextBox1.Text = "DD"
+        Click(f.Button6)
+        f.TextBox1.Text = "E"
+        Click(f.Button1)
+        f.TextBox1.Text = "EE"
+        Click(f.Button6)
+        Assert.Equal("B,C,DD,EE", Column("Select 名称 from 教材类型 Order by 顺序"))
+    End Sub
+
+    <Fact>
+    Public Sub BooksAreNumberedAndMovedWithinTheirType()
+        Ui.Start()
+        SeedUnits()
+        Exec("Insert into 课本(教材类型, 名称, 顺序) Values(1, '三年级下', 2)")
+        Exec("Insert into 教材类型(名称, 顺序) Values('外研版', 2)")
+        Dim f As New frmGroup
+        f.Show()
+        Pick(f.ListBox1, "外研版")
+        For Each name As String In {"一年级", "二年级", "三年级"}
+            f.TextBox2.Text = name
+            Click(f.Button7)
+        Next
+        Assert.Equal("1,2,3", Column("Select 顺序 from 课本 where 教材类型=2 Order by 顺序"))
+
+        Pick(f.ListBox2, "三年级")
+        Click(f.Button10)
+        Assert.Equal("一年级,三年级,二年级", Names(f.ListBox2))
+        Pick(f.ListBox2, "一年级")
+        Click(f.Button12)
+        Assert.Equal("三年级,二年级,一年级", Names(f.ListBox2))
+        Pick(f.ListBox2, "一年级")
+        Click(f.Button9)
+        Assert.Equal("一年级,三年级,二年级", Names(f.ListBox2))
+        Pick(f.ListBox2, "一年级")
+        Click(f.Button11)
+        Assert.Equal("三年级,一年级,二年级", Names(f.ListBox2))
+        Pick(f.ListBox2, "三年级")
+        Click(f.Button22)
+        Assert.Equal("1,2", Column("Select 顺序 from 课本 where 教材类型=2 Order by 顺序"))
+        ' The other type's book keeps its number.
+        Assert.Equal("1,2", Column("Select 顺序 from 课本 where 教材类型=1 Order by 顺序"))
     End Sub
 
     <Fact>
