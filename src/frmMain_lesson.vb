@@ -94,12 +94,12 @@ Public Class frmMain_lesson
         Call InitializeTree()
         Dim [myClass] As New MainClass
         [myClass].ConnectDb()
-        ' Binding a non-empty table selects its first row, so the check below fails only when 课程
-        ' is empty.
+        ' The first row of a non-empty table is selected (binding does not do it under Mono), so the
+        ' check below fails only when 课程 is empty.
         ListBox1.DataSource = [myClass].GetTableBySql("Select * from 课程 Order by Id desc")
         ListBox1.DisplayMember = "名称"
         ListBox1.ValueMember = "Id"
-        Dim strPicture As String
+        If ListBox1.Items.Count > 0 Then ListBox1.SelectedIndex = 0
         If ListBox1.SelectedIndex >= 0 Then
             ' The stored 背景 file is tried first. If it is missing, the last three characters are
             ' replaced in turn with jpg, png and gif. Example: "a.bmp" is tried as "a.jpg", then
@@ -262,14 +262,14 @@ Public Class frmMain_lesson
             [myClass].ConnectDb()
             Dim strLesson As String = strTempTag.Replace("Lesson:", "")
             Dim strUnitId As String = Convert.ToString(TreeView1.SelectedNode.Parent.Tag).Replace("Unit:", "")
-            Dim strOrder As String = [myClass].GetSingleField("Select 顺序 from 单元课程 where 课程=" & strLesson)
+            Dim strOrder As String = [myClass].GetSingleField("Select 顺序 from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
             Dim strNewSelect As String = [myClass].GetSingleField("Select top 1 课程 from 单元课程 where 单元=" & strUnitId & " and 顺序<" & strOrder & " Order by 顺序 desc")
             strNode = "Lesson:" & strNewSelect
             If strNewSelect = "" Then
                 strNewSelect = [myClass].GetSingleField("Select top 1 课程 from 单元课程 where 单元=" & strUnitId & " and 顺序>" & strOrder & " Order by 顺序 asc")
                 strNode = "Lesson:" & strNewSelect
                 If strNewSelect = "" Then
-                    strNewSelect = [myClass].GetSingleField("Select 单元 from 单元课程 where 课程=" & strLesson)
+                    strNewSelect = strUnitId
                     strNode = "Unit:" & strNewSelect
                 End If
             End If
@@ -427,8 +427,9 @@ Public Class frmMain_lesson
             Dim strId As String = ListBox1.SelectedValue
             Dim [myClass] As New MainClass
             [myClass].ConnectDb()
-            ' This deletes the 课程 row itself, not just its place in a unit. The list and tree are
+            ' This deletes the 课程 row itself and its places in units. The list and tree are
             ' reloaded afterwards.
+            Call RemoveFromUnits([myClass], strId)
             [myClass].boolExecuteSql("Delete from 课程 where Id=" & strId)
             ListBox1.DataSource = [myClass].GetTableBySql("Select * from 课程 Order by Id desc")
             ListBox1.DisplayMember = "名称"
@@ -454,6 +455,7 @@ Public Class frmMain_lesson
                 ' The picture is cleared only when no lessons remain. Otherwise the first row's
                 ' picture replaces it.
                 PictureBox1.Image = Nothing
+                strPicture = ""
             End If
             [myClass].CloseDb()
             Call InitializeTree()
@@ -504,6 +506,7 @@ Public Class frmMain_lesson
         ListBox1.DisplayMember = "名称"
         ListBox1.ValueMember = "Id"
         [myClass].CloseDb()
+        strPicture = ""
     End Sub
 
     Private Sub btnZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnZoom.Click
@@ -546,6 +549,7 @@ Public Class frmMain_lesson
         Dim [myClass] As New MainClass
         [myClass].ConnectDb()
         For Each row As DataRowView In ListBox1.SelectedItems
+            Call RemoveFromUnits([myClass], row("Id"))
             [myClass].boolExecuteSql("Delete from 课程 where Id=?", row("Id"))
         Next
         ListBox1.DataSource = [myClass].GetTableBySql("Select * from 课程 Order by Id desc")
@@ -553,7 +557,18 @@ Public Class frmMain_lesson
         ListBox1.ValueMember = "Id"
         [myClass].CloseDb()
         PictureBox1.Image = Nothing
+        strPicture = ""
         Call InitializeTree()
+    End Sub
+
+    ''' <summary>
+    ''' Removes the lesson's places in units, closing each unit's gap as btnRemoveLesson_Click does.
+    ''' </summary>
+    Private Sub RemoveFromUnits(ByVal [myClass] As MainClass, ByVal intLesson As Integer)
+        For Each row As DataRow In [myClass].GetTableBySql("Select 单元, 顺序 from 单元课程 where 课程=?", intLesson).Rows
+            [myClass].boolExecuteSql("Update 单元课程 Set 顺序=顺序-1 where 单元=? and 顺序>?", row("单元"), row("顺序"))
+        Next
+        [myClass].boolExecuteSql("Delete from 单元课程 where 课程=?", intLesson)
     End Sub
 
     ''' <summary>

@@ -32,6 +32,8 @@ Public Class LessonListTests
         SeedLessons("L1", "L2", "L3")
         Dim f As frmMain_lesson = OpenLessons()
         SelectNode(f, "Unit:1")
+        ' The list opens on its first lesson, so a unit can take lessons at once.
+        Assert.True(f.btnAddAllLessons.Enabled)
         Pick(f.ListBox1, "L2")
         Click(f.btnAddLesson)
         Assert.Equal("2", UnitLessons())
@@ -66,10 +68,40 @@ Public Class LessonListTests
     End Sub
 
     <Fact>
+    Public Sub RemoveALessonFromOneOfTheTwoUnitsThatHoldIt()
+        Ui.Start()
+        SeedUnits("Unit 1", "Unit 2")
+        SeedLessons("L1", "L2", "L3")
+        Dim f As frmMain_lesson = OpenLessons()
+        SelectNode(f, "Unit:1")
+        Click(f.btnAddAllLessons)
+        SelectNode(f, "Unit:2")
+        Pick(f.ListBox1, "L1")
+        Click(f.btnAddLesson)
+        Click(f.btnAddAllLessons)
+        Assert.Equal("1,3,2", Column("Select 课程 from 单元课程 where 单元=2 Order by 顺序"))
+
+        ' The last match of a tag is Unit 2's node; Unit 1 keeps its own orders.
+        SelectNode(f, "Lesson:1")
+        Click(f.btnRemoveLesson)
+        Assert.Equal("1,2", Column("Select 顺序 from 单元课程 where 单元=2 Order by 顺序"))
+        Assert.Equal("3,2,1", UnitLessons())
+        Assert.Equal("1,2,3", Column("Select 顺序 from 单元课程 where 单元=1 Order by 顺序"))
+        SelectNode(f, "Lesson:3")
+        Click(f.btnRemoveLesson)
+        SelectNode(f, "Lesson:2")
+        Click(f.btnRemoveLesson)
+        Assert.Equal("Unit:2", f.TreeView1.SelectedNode.Tag)
+    End Sub
+
+    <Fact>
     Public Sub DeleteOneOrSeveralLessonsAfterAsking()
         Ui.Start()
+        SeedUnits("Unit 1")
         SeedLessons("L1", "L2", "L3", "L4")
         Dim f As frmMain_lesson = OpenLessons()
+        SelectNode(f, "Unit:1")
+        Click(f.btnAddAllLessons)
         Pick(f.ListBox1, "L4")
         Answer = DialogResult.No
         Click(f.btnDeleteLesson)
@@ -78,6 +110,9 @@ Public Class LessonListTests
         Answer = DialogResult.Yes
         Click(f.btnDeleteLesson)
         Assert.Equal("1,2,3", Column("Select Id from 课程 Order by Id"))
+        ' Its place in the unit goes too, and the unit's orders close up.
+        Assert.Equal("3,2,1", UnitLessons())
+        Assert.Equal("1,2,3", Column("Select 顺序 from 单元课程 Order by 顺序"))
 
         f.ListBox1.ClearSelected()
         Click(f.Button_batDelete)
@@ -86,7 +121,17 @@ Public Class LessonListTests
         f.ListBox1.SetSelected(f.ListBox1.FindStringExact("L3"), True)
         Click(f.Button_batDelete)
         Assert.Equal("2", Column("Select Id from 课程"))
+        Assert.Equal("2", UnitLessons())
+        Assert.Equal("1", Column("Select 顺序 from 单元课程"))
         Assert.Equal(1, f.ListBox1.Items.Count)
+        Assert.Null(f.PictureBox1.Image)
+        ' With no picture shown, 更换背景图 does nothing, after either delete.
+        FileToPick = NewPicture("new.png", Color.Red)
+        Click(f.Button_changebk)
+        Pick(f.ListBox1, "L2")
+        Click(f.btnDeleteLesson)
+        Assert.Equal("0", Value("Select Count(Id) from 单元课程"))
+        Click(f.Button_changebk)
         Assert.Null(f.PictureBox1.Image)
     End Sub
 
@@ -95,19 +140,23 @@ Public Class LessonListTests
         Ui.Start()
         SeedLessons("b", "a")
         Dim f As frmMain_lesson = OpenLessons()
-        Exec("Insert into 课程(名称, 背景, 有效) Values('c', 'c.jpg', 1)")
-        Click(f.btnRefresh)
-        Assert.Equal("c", f.ListBox1.GetItemText(f.ListBox1.Items(0)))
-        Click(f.btnSortName)
-        Assert.Equal("a", f.ListBox1.GetItemText(f.ListBox1.Items(0)))
-
-        ' The stored .png is shown; a picture chosen for 更换背景图 replaces that file.
-        Pick(f.ListBox1, "b")
+        ' The newest lesson's stored .png is shown on opening; 更换背景图 replaces that file.
         Assert.Equal(Color.Green.ToArgb, New Bitmap(f.PictureBox1.Image).GetPixel(5, 5).ToArgb)
         FileToPick = NewPicture("new.png", Color.Red)
         Click(f.Button_changebk)
         Assert.Equal(Color.Red.ToArgb, New Bitmap(f.PictureBox1.Image).GetPixel(5, 5).ToArgb)
-        Assert.Equal("b.png", Value("Select 背景 from 课程 where 名称='b'"))
+        Assert.Equal(Color.Red.ToArgb, New Bitmap(DataFile("PictureData", "a.png")).GetPixel(5, 5).ToArgb)
+        Assert.Equal("a.png", Value("Select 背景 from 课程 where 名称='a'"))
+
+        Exec("Insert into 课程(名称, 背景, 有效) Values('c', 'c.jpg', 1)")
+        Click(f.btnRefresh)
+        Assert.Equal("c", f.ListBox1.GetItemText(f.ListBox1.Items(0)))
+        ' After 刷新 no lesson's picture is chosen, so 更换背景图 changes no file.
+        FileToPick = NewPicture("blue.png", Color.Blue)
+        Click(f.Button_changebk)
+        Assert.Equal(Color.Red.ToArgb, New Bitmap(DataFile("PictureData", "a.png")).GetPixel(5, 5).ToArgb)
+        Click(f.btnSortName)
+        Assert.Equal("a", f.ListBox1.GetItemText(f.ListBox1.Items(0)))
     End Sub
 
     <Fact>
