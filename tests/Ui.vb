@@ -24,6 +24,8 @@ Friend Module Ui
         Messages.Clear()
         Answer = DialogResult.Yes
         FileToPick = ""
+        ' Mono's file dialogs open in the folder its config last saved, which may be gone by now.
+        GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig").GetMethod("SetValue").Invoke(Nothing, New Object() {"FileDialog", "LastFolder", IO.Path.GetTempPath()})
         If tmrDialogs IsNot Nothing Then tmrDialogs.Dispose()
         tmrDialogs = New Timer With {.Interval = 50}
         tmrDialogs.Start()
