@@ -506,7 +506,6 @@ Public Class frmMain_lesson
         ListBox1.DisplayMember = "名称"
         ListBox1.ValueMember = "Id"
         [myClass].CloseDb()
-        strPicture = ""
     End Sub
 
     Private Sub btnZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnZoom.Click

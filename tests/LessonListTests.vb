@@ -151,10 +151,11 @@ Public Class LessonListTests
         Exec("Insert into 课程(名称, 背景, 有效) Values('c', 'c.jpg', 1)")
         Click(f.btnRefresh)
         Assert.Equal("c", f.ListBox1.GetItemText(f.ListBox1.Items(0)))
-        ' After 刷新 no lesson's picture is chosen, so 更换背景图 changes no file.
+        ' 刷新 leaves the picture shown, so 更换背景图 still replaces it.
         FileToPick = NewPicture("blue.png", Color.Blue)
         Click(f.Button_changebk)
-        Assert.Equal(Color.Red.ToArgb, New Bitmap(DataFile("PictureData", "a.png")).GetPixel(5, 5).ToArgb)
+        Assert.Equal(Color.Blue.ToArgb, New Bitmap(f.PictureBox1.Image).GetPixel(5, 5).ToArgb)
+        Assert.Equal(Color.Blue.ToArgb, New Bitmap(DataFile("PictureData", "a.png")).GetPixel(5, 5).ToArgb)
         Click(f.btnSortName)
         Assert.Equal("a", f.ListBox1.GetItemText(f.ListBox1.Items(0)))
     End Sub
