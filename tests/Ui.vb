@@ -26,6 +26,9 @@ Friend Module Ui
         FileToPick = ""
         ' Mono's file dialogs open in the folder its config last saved, which may be gone by now.
         GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig").GetMethod("SetValue").Invoke(Nothing, New Object() {"FileDialog", "LastFolder", IO.Path.GetTempPath()})
+        ' Mono aborts xunit's last work item as the program ends; if that item is what starts the
+        ' first timer, Mono crashes. The timers' thread is started here instead.
+        Threading.Tasks.Task.Delay(1).Wait()
         If tmrDialogs IsNot Nothing Then tmrDialogs.Dispose()
         tmrDialogs = New Timer With {.Interval = 50}
         tmrDialogs.Start()
