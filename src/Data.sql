@@ -20,3 +20,4 @@ CREATE VIEW View_单元课程 AS
 CREATE TABLE MSysQueries (Name TEXT PRIMARY KEY, SQL TEXT);
 INSERT INTO MSysQueries VALUES ('Proc_单词列表', 'SELECT Id, 单词 FROM 词典 WHERE 单词 LIKE ? || ''%'' ORDER BY 单词');
 INSERT INTO MSysQueries VALUES ('Proc_单词信息', 'SELECT * FROM 词典 WHERE Id = ?');
+INSERT INTO MSysQueries VALUES ('Proc_添加单词', 'INSERT INTO 词典 (单词, 释义, 例句, 图片, 短语) VALUES (?, ?, ?, ?, ?)');

@@ -81,6 +81,7 @@ Public Class MainClass
     ' 利用存储过程，添加一个单词
     Public Function boolAddWord(ByVal strWord As String, ByVal strExplain As String, ByVal strSentence As String, ByVal strPicture As String, ByVal boolPhrase As Int32) As Boolean
         Dim oCmd As OleDbCommand = New OleDbCommand("Proc_添加单词", oConnection)
+        oCmd.CommandType = CommandType.StoredProcedure
         ' The command text is the stored query's name. OLE DB binds parameters by position, not by
         ' name, so this Add order must match the query's parameter order.
         oCmd.Parameters.Add(New OleDbParameter("strWord", OleDbType.VarChar))

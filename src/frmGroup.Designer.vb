@@ -389,7 +389,7 @@ Partial Class frmGroup
         'dlgSelectPicture
         '
         Me.dlgSelectPicture.DefaultExt = "jpg"
-        Me.dlgSelectPicture.Filter = "图片文件|*.gif"
+        Me.dlgSelectPicture.Filter = "图片文件|*.jpg;*.gif"
         Me.dlgSelectPicture.Title = "请选择单词对应的图片文件"
         '
         'btnAddConver

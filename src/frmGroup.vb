@@ -666,6 +666,7 @@ Public Class frmGroup
                 intBook = ListBox2.SelectedIndex
                 BookId = CStr(ListBox2.SelectedValue)
 
+                If pbCover.Image IsNot Nothing Then pbCover.Image.Dispose()
                 pbCover.Image = Nothing
                 btnAddConver.Text = "添加封面"
 
@@ -1006,6 +1007,7 @@ Public Class frmGroup
 
 
             ' A null or blank 图片 clears the picture without probing the folder.
+            If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
             If dt.Rows(0)("图片") Is DBNull.Value Then
                 PictureBox1.Image = Nothing
             Else
@@ -1043,6 +1045,7 @@ Public Class frmGroup
             End If
 
             dt.Dispose()
+            db.CloseDb()
 
         Else
             Button19.Enabled = False

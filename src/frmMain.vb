@@ -9,7 +9,7 @@ Public Class frmMain
             ' launcher stays visible.
             Me.Hide()
         Catch ex As Exception
-            Return
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -20,7 +20,7 @@ Public Class frmMain
             f.Show()
             Me.Hide()
         Catch ex As Exception
-            Return
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -30,7 +30,7 @@ Public Class frmMain
             Dim f As New frmExport
             f.Show()
         Catch ex As Exception
-            Return
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class

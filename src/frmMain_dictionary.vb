@@ -68,6 +68,13 @@ Public Class frmMain_dictionary
             Exit Sub
         End If
 
+        If oParent.Tag = strTag Then
+            oParent.Checked = True
+            TreeView1.SelectedNode = oParent
+            TreeView1.SelectedNode.Expand()
+            Exit Sub
+        End If
+
         For Each oNode In oParent.Nodes
             If oNode.Tag = strTag Then
                 oNode.Checked = True
@@ -153,6 +160,7 @@ Public Class frmMain_dictionary
                     txtSentence.Text = ""
 
                 End If
+                If picSample.Image IsNot Nothing Then picSample.Image.Dispose()
                 If dtWord.Rows(0).Item("图片") IsNot DBNull.Value Then
                     If CType(dtWord.Rows(0).Item("图片"), String).Trim <> "" Then
                         strPicId = objDb.FilePathRoot & "\PictureData\" & dtWord.Rows(0).Item("图片")

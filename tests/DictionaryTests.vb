@@ -54,6 +54,13 @@ Public Class DictionaryTests
 
         Click(f.btnGroup)
         Assert.NotNull(Opened(Of frmGroup)())
+
+        ' The stored add query adds a word as well.
+        Dim db As New MainClass
+        db.ConnectDb()
+        Assert.True(db.boolAddWord("pear", "梨", "A pear.", "", 0))
+        db.CloseDb()
+        Assert.Equal("apple,pear", Column("Select 单词 from 词典 Order by 单词"))
     End Sub
 
     <Fact>

@@ -35,9 +35,12 @@ Public Class GroupTests
 
         ' A dictionary word: its meaning, example, then linked once only, then unlinked.
         f.TextBox4.Text = "ba"
+        Dim connections As Integer = OpenConnections(True)
+        Pick(f.ListBox5, "bag")
         Pick(f.ListBox5, "bag")
         Assert.Equal("书包", f.Label7.Text)
         Assert.Equal("My bag.", f.Label8.Text)
+        Assert.True(OpenConnections() <= connections)
         f.ListBox3.SelectedIndex = 0
         Click(f.Button19)
         Assert.Equal("bag", Names(f.ListBox4))

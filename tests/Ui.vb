@@ -99,6 +99,16 @@ Friend Module Ui
         db.CloseDb()
     End Sub
 
+    ''' <summary>
+    ''' How many files this process holds open on Data.db: each open connection holds one. Leaked
+    ''' connections close only when the collector finalizes them; collect runs it first, for a baseline.
+    ''' </summary>
+    Friend Function OpenConnections(Optional ByVal collect As Boolean = False) As Integer
+        If collect Then GC.Collect() : GC.WaitForPendingFinalizers()
+        Dim p As Process = Process.Start(New ProcessStartInfo("ls", "-l /proc/" & Process.GetCurrentProcess().Id & "/fd") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Return p.StandardOutput.ReadToEnd().Split(vbLf).Count(Function(l) l.EndsWith("/Data.db"))
+    End Function
+
     ''' <summary>The values of a column, in the order of the query, joined by ",".</summary>
     Friend Function Column(ByVal strSql As String) As String
         Return String.Join(",", Sql(strSql).Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0))))
