@@ -18,12 +18,12 @@ Public Class frmEditer
         right = 1
         top = 2
         bottom = 3
+        none = 4
     End Enum
     Private Function GetHotAreaName(ByVal strTag As String) As String
         ' Tags come in two forms: "热点 N" for an area not yet saved, and "name|id" once it has a
-        ' record. Only the part before "|" is returned, and only when the tag does not end in "0";
-        ' any other tag is returned whole.
-        If strTag.IndexOf("|") > 0 And strTag.Substring(strTag.Length - 1, 1) <> "0" Then
+        ' record. Only the part before "|" is returned; a tag without "|" is returned whole.
+        If strTag.IndexOf("|") > 0 Then
             Return strTag.Split("|")(0)
         Else
             Return strTag
@@ -49,7 +49,7 @@ Public Class frmEditer
     Private Sub DrawHotArea(ByVal sender As Object, ByVal e As PaintEventArgs)
         Dim l As Label = sender
         Dim p As New Pen(Color.Orange, 3)
-        e.Graphics.DrawRectangle(p, e.ClipRectangle.X, e.ClipRectangle.Y, e.ClipRectangle.X + e.ClipRectangle.Width - 1, e.ClipRectangle.Y + e.ClipRectangle.Height - 1)
+        e.Graphics.DrawRectangle(p, e.ClipRectangle.X, e.ClipRectangle.Y, e.ClipRectangle.Width - 1, e.ClipRectangle.Height - 1)
         p.Dispose()
     End Sub
 
@@ -72,9 +72,9 @@ Public Class frmEditer
             intAreaId = Convert.ToInt32(GetHotAreaRecordId(l.Tag))
             Dim dt As DataTable = cls.GetTableBySql("Select * from 热点 where Id=" & GetHotAreaRecordId(l.Tag))
             TextBox6.Text = dt.Rows(0)("名称")
-            ' This form has no space after ";". The Trim in Button1 and Button3 accepts it either
-            ' way.
-            Label3.Text = dt.Rows(0)("X") & "," & dt.Rows(0)("Y") & ";" & dt.Rows(0)("宽") & "," & dt.Rows(0)("高")
+            ' The label's own geometry, which may differ from the record after a resize, is what
+            ' Button1 and Button3 match.
+            Label3.Text = l.Left & "," & l.Top & "; " & l.Width & "," & l.Height
             TextBox1.Text = dt.Rows(0)("内容")
             TextBox2.Text = dt.Rows(0)("说明")
             TextBox3.Text = dt.Rows(0)("Memo")
@@ -117,7 +117,8 @@ Public Class frmEditer
 
     ''' <summary>
     ''' Each edge is a 2-pixel strip that stops 2 pixels short of the corners. Pointing at a strip
-    ''' only sets the cursor and remembers the edge to resize.
+    ''' only sets the cursor and remembers the edge to resize; pointing inside, with no button
+    ''' held, forgets it.
     ''' </summary>
     Private Sub ChangeHotAreaSize_Step2(ByVal sender As Object, ByVal e As MouseEventArgs)
         Dim l As Label = sender
@@ -139,6 +140,7 @@ Public Class frmEditer
             l.Cursor = Cursors.SizeNS
         Else
             l.Cursor = Cursors.Default
+            If e.Button = Windows.Forms.MouseButtons.None Then Adjust = mPosition.none
         End If
     End Sub
 
@@ -155,8 +157,8 @@ Public Class frmEditer
         Dim moveto As Integer
         moveto = e.X - intOldX
         d = e.Y - intOldY
-        ' Adjust keeps the last edge the pointer passed over, even after the cursor has gone back
-        ' to Default.
+        ' Adjust keeps the last edge the pointer passed over; pointing inside with no button held
+        ' sets it to none, which moves nothing.
         Select Case Adjust
             Case mPosition.left
                 l.Left = l.Left + moveto
@@ -259,6 +261,7 @@ Public Class frmEditer
         If intLesson = 0 Then
             If Not cls.boolExecuteSql("Insert into 课程(有效) Values(0)") Then
                 MessageBox.Show("创建新课程失败。")
+                cls.CloseDb()
                 Exit Sub
             End If
             intLesson = Convert.ToInt32(cls.GetSingleField("Select top 1 Id from 课程 Order by Id desc"))
@@ -362,6 +365,10 @@ Public Class frmEditer
             MessageBox.Show("请输入热点区域英文内容。")
             Exit Sub
         End If
+        If Label3.Text = "" Then
+            MessageBox.Show("请选择要保存的热点。")
+            Exit Sub
+        End If
         Dim cls As New MainClass
         Dim intJump As Integer = 0
         Dim strSoundFile As String
@@ -446,6 +453,8 @@ Public Class frmEditer
                     intAreaId = 0
                 End If
                 PictureBox1.Controls.Remove(lb)
+                myHotAreas.Remove(lb)
+                lb.Dispose()
                 TextBox6.Text = ""
                 Label3.Text = ""
                 TextBox1.Text = ""
@@ -590,6 +599,7 @@ Public Class frmEditer
         cls2.ConnectDb()
         If Not cls2.boolExecuteSql("Insert into 课程(有效) Values(0)") Then
             MessageBox.Show("创建课程失败。")
+            cls2.CloseDb()
             Exit Sub
         End If
         intLesson = Convert.ToInt32(cls2.GetSingleField("Select top 1 Id from 课程 Order by Id desc"))

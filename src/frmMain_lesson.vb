@@ -48,6 +48,7 @@ Public Class frmMain_lesson
         myTable2.Dispose()
         TreeView1.ExpandAll()
         TreeView1.Focus()
+        [myClass].CloseDb()
     End Sub
 
     ''' <summary>
@@ -447,6 +448,7 @@ Public Class frmMain_lesson
                     End If
                 End If
                 If strPicture <> "" Then
+                    If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
                     PictureBox1.Image = Image.FromFile(strPicture)
                 End If
 
@@ -489,6 +491,7 @@ Public Class frmMain_lesson
                 End If
             End If
             If strPicture <> "" Then
+                If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
                 PictureBox1.Image = Image.FromFile(strPicture)
             End If
 
@@ -579,6 +582,7 @@ Public Class frmMain_lesson
         [myClass] = New MainClass
         [myClass].ConnectDb()
         Dim d As New OpenFileDialog
+        Dim bytNew As Byte()
         d.Filter = "Jpeg或Png 格式图片文件|*.jpg;*png;*.gif"
         If d.ShowDialog() = Windows.Forms.DialogResult.OK Then
             If strPicture <> "" Then
@@ -587,14 +591,18 @@ Public Class frmMain_lesson
                 PictureBox1.Image.Dispose()
                 PictureBox1.Image = Nothing
                 Try
+                    ' The new file is read before the old one is deleted, so a file that cannot be
+                    ' read leaves the old picture file in place.
+                    bytNew = System.IO.File.ReadAllBytes(d.FileName)
                     System.IO.File.Delete(strPicture)
                 Catch ex As Exception
                     MessageBox.Show(ex.ToString())
+                    [myClass].CloseDb()
                     Exit Sub
                 End Try
                 ' The copy keeps the old file name, so the extension may not match the new file's
                 ' format. Image.FromFile reads the format from the content.
-                System.IO.File.Copy(d.FileName, strPicture)
+                System.IO.File.WriteAllBytes(strPicture, bytNew)
                 PictureBox1.Image = Image.FromFile(strPicture)
             End If
         End If

@@ -15,12 +15,13 @@ Public Class frmZoom
         right = 1
         top = 2
         bottom = 3
+        none = 4
     End Enum
     ''' <summary>
     ''' Saved areas carry tags of the form "name|id". A tag with no bar is returned as it stands.
     ''' </summary>
     Private Function GetHotAreaName(ByVal strTag As String) As String
-        If strTag.IndexOf("|") > 0 And strTag.Substring(strTag.Length - 1, 1) <> "0" Then
+        If strTag.IndexOf("|") > 0 Then
             Dim sArray() As String = strTag.Split("|")
             GetHotAreaName = sArray(0)
         Else
@@ -43,7 +44,7 @@ Public Class frmZoom
         Dim I As Label = sender
         Dim Pen1 As Pen
         Pen1 = New Pen(Drawing.Color.Green, 3)
-        e.Graphics.DrawRectangle(Pen1, e.ClipRectangle.X, e.ClipRectangle.Y, e.ClipRectangle.X + e.ClipRectangle.Width - 1, e.ClipRectangle.Y + e.ClipRectangle.Height - 1)
+        e.Graphics.DrawRectangle(Pen1, e.ClipRectangle.X, e.ClipRectangle.Y, e.ClipRectangle.Width - 1, e.ClipRectangle.Height - 1)
         Pen1.Dispose()
     End Sub
     ''' <summary>
@@ -110,6 +111,8 @@ Public Class frmZoom
             HotArea.Cursor = Cursors.SizeNS
         Else
             HotArea.Cursor = Cursors.Default
+            ' Pointing inside with no button held forgets the edge: a press there resizes nothing.
+            If e.Button = Windows.Forms.MouseButtons.None Then Adjust = mPosition.none
         End If
     End Sub
     ''' <summary>
@@ -155,6 +158,7 @@ Public Class frmZoom
             .Tag = "热点 " & intAreaIndex.ToString
         End With
         Me.txtName.Text = "热点 " & intAreaIndex.ToString
+        intAreaId = 0
         intAreaIndex += 1
         Me.txtFromPoint.Text = HotArea.Left & "," & HotArea.Top
         Me.txtToPoint.Text = HotArea.Left + HotArea.Width - 1 & "," & HotArea.Top + HotArea.Height - 1
@@ -185,6 +189,7 @@ Public Class frmZoom
             .Tag = strName & "|" & intId
         End With
         Me.txtName.Text = strName
+        intAreaId = intId
         ' The count is raised for loaded areas too, so Save is allowed after loading.
         intAreaIndex += 1
         Me.txtFromPoint.Text = HotArea.Left & "," & HotArea.Top
@@ -272,9 +277,14 @@ Public Class frmZoom
             Exit Sub
         End If
 
-        Mc.boolExecuteSql("Insert into 放大热点(课程, 名称, 起点坐标, 终点坐标, 跳转) " & _
-                        "Values(" & intLesson & ", '" & Me.txtName.Text.Trim.Replace("'", "''") & "', '" & Me.txtFromPoint.Text.Replace("'", "''") & " ', '" & _
-                        Me.txtToPoint.Text.Replace("'", "''") & "', " & Me.comboJump.SelectedValue & ")")
+        ' An area shown from its record (intAreaId) is updated; a new one is inserted.
+        If intAreaId = 0 Then
+            Mc.boolExecuteSql("Insert into 放大热点(课程, 名称, 起点坐标, 终点坐标, 跳转) " & _
+                            "Values(" & intLesson & ", '" & Me.txtName.Text.Trim.Replace("'", "''") & "', '" & Me.txtFromPoint.Text.Replace("'", "''") & " ', '" & _
+                            Me.txtToPoint.Text.Replace("'", "''") & "', " & Me.comboJump.SelectedValue & ")")
+        Else
+            Mc.boolExecuteSql("Update 放大热点 Set 名称=?, 起点坐标=?, 终点坐标=?, 跳转=? where Id=?", Me.txtName.Text.Trim, Me.txtFromPoint.Text, Me.txtToPoint.Text, Me.comboJump.SelectedValue, intAreaId)
+        End If
         Dim dt As DataTable = Mc.GetTableBySql("Select *  from 放大热点 where 课程=" & intLesson)
         With Me.listZoom
             .DataSource = dt
@@ -288,9 +298,10 @@ Public Class frmZoom
             ' The area to tag is found by matching its left and top against the From text box.
             ' That box holds the area last clicked, created or resized.
             If HotArea.Left.ToString = From_(0) And HotArea.Top.ToString = From_(1) Then
-                ' The record id is taken as the highest Id in the table, so this must run right
-                ' after the insert above.
-                HotArea.Tag = GetHotAreaName(HotArea.Tag) & "|" & Mc.GetSingleField("Select top 1 Id from 放大热点 Order by Id desc")
+                ' A new record's id is taken as the highest Id in the table, so this must run right
+                ' after the insert above. A saved area keeps its id.
+                If intAreaId = 0 Then HotArea.Tag = GetHotAreaName(HotArea.Tag) & "|" & Mc.GetSingleField("Select top 1 Id from 放大热点 Order by Id desc")
+                intAreaId = GetHotAreaRecordId(HotArea.Tag)
                 MessageBox.Show("保存成功。")
                 Exit For
             End If
@@ -314,6 +325,7 @@ Public Class frmZoom
                 HotArea.Dispose()
             Next
             myHotAreas.Clear()
+            intAreaId = 0
             Dim I As Int16
             Dim intTop%, intLeft%, intWidth%, intHeight%
             For I = 0 To dt.Rows.Count - 1

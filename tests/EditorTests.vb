@@ -66,6 +66,12 @@ Public Class EditorTests
         Assert.Equal("Hello", f.TextBox1.Text)
         Click(f.Button3)
         Assert.Equal("Bye", Column("Select 内容 from 热点"))
+        ' With no area selected after the delete, saving asks for one.
+        f.TextBox6.Text = "x"
+        f.TextBox1.Text = "y"
+        Click(f.Button1)
+        Assert.Equal("请选择要保存的热点。", Messages.Last)
+        Assert.Equal("Bye", Column("Select 内容 from 热点"))
 
         ' 新建 starts another lesson; closing drops it while it is unsaved.
         Click(f.Button4)
@@ -95,6 +101,12 @@ Public Class EditorTests
         Raise(door, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 1, 39, 15, 0))
         Raise(door, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 59, 15, 0))
         Assert.Equal("20,20; 60,30", f.Label3.Text)
+        ' A drag that starts inside it resizes nothing; a right-click selects it again.
+        Raise(door, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 30, 15, 0))
+        Raise(door, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 30, 15, 0))
+        Raise(door, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 20, 15, 0))
+        Assert.Equal("20,20; 60,30", f.Label3.Text)
+        Click(door)
         Click(f.Button1)
         Assert.Equal("60", Value("Select 宽 from 热点"))
 

@@ -30,6 +30,7 @@ Public Class LessonListTests
         Ui.Start()
         SeedUnits("Unit 1")
         SeedLessons("L1", "L2", "L3")
+        Dim connections As Integer = OpenConnections(True)
         Dim f As frmMain_lesson = OpenLessons()
         SelectNode(f, "Unit:1")
         ' The list opens on its first lesson, so a unit can take lessons at once.
@@ -42,6 +43,8 @@ Public Class LessonListTests
         Click(f.btnAddAllLessons)
         Assert.Equal("2,3,1", UnitLessons())
         Assert.Equal(3, f.TreeView1.Nodes(0).Nodes(0).Nodes(0).Nodes.Count)
+        ' Each rebuild of the tree closes its connection.
+        Assert.True(OpenConnections() <= connections)
 
         SelectNode(f, "Lesson:1")
         Click(f.btnMoveTop)

@@ -18,11 +18,21 @@ Public Class LessonToolTests
         Assert.Equal("请先创建热点。", Messages.Last)
 
         Drag(f.picBackground, 20, 20, 80, 60)
+        ' A drag that starts inside the area resizes nothing.
+        Dim area As Label = f.picBackground.Controls.OfType(Of Label).Single()
+        Raise(area, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 30, 20, 0))
+        Drag(area, 30, 20, 40, 25)
+        Assert.Equal("20,20", f.txtFromPoint.Text)
         f.txtJumpKeyword.Text = "B"
         Assert.Equal("Popup B", f.comboJump.Text)
         Click(f.btnSave)
         Assert.Equal("保存成功。", Messages.Last)
         Assert.Equal("1|热点 0|20,20 |80,60|3", Value("Select 课程 + '|' + 名称 + '|' + 起点坐标 + '|' + 终点坐标 + '|' + CStr(跳转) from 放大热点"))
+        ' Saving a saved area again updates its record.
+        Click(area)
+        f.txtName.Text = "door"
+        Click(f.btnSave)
+        Assert.Equal("door", Column("Select 名称 from 放大热点"))
 
         f.listZoom.SelectedIndex = 0
         Click(f.btnDelete)

@@ -101,7 +101,7 @@ Friend Module Ui
 
     ''' <summary>
     ''' How many files this process holds open on Data.db: each open connection holds one. Leaked
-    ''' connections close only when the collector finalizes them; collect runs it first, for a baseline.
+    ''' connections close only when the collector finalizes them; collect runs it first.
     ''' </summary>
     Friend Function OpenConnections(Optional ByVal collect As Boolean = False) As Integer
         If collect Then GC.Collect() : GC.WaitForPendingFinalizers()
