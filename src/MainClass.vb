@@ -50,7 +50,7 @@ Public Class MainClass
         Dim dsTables As DataSet = New DataSet
         Adapter.Fill(dsTables, "WordList")
 
-        dtWordList = DirectCast(dsTables.Tables("WordList"), DataTable)
+        dtWordList = dsTables.Tables("WordList")
         oCmd.Dispose()
         Adapter.Dispose()
         dsTables.Dispose()
@@ -72,7 +72,7 @@ Public Class MainClass
         Dim dsTables As DataSet = New DataSet
         Adapter.Fill(dsTables, "WordDetail")
 
-        dtWordDetail = DirectCast(dsTables.Tables("WordDetail"), DataTable)
+        dtWordDetail = dsTables.Tables("WordDetail")
         oCmd.Dispose()
         Adapter.Dispose()
         dsTables.Dispose()
@@ -119,7 +119,7 @@ Public Class MainClass
         Dim Adapter As OleDbDataAdapter = New OleDbDataAdapter(oCmd)
         Dim dsTables As DataSet = New DataSet
         Adapter.Fill(dsTables, "List")
-        GetTableBySql = DirectCast(dsTables.Tables("List"), DataTable)
+        GetTableBySql = dsTables.Tables("List")
         oCmd.Dispose()
         Adapter.Dispose()
         dsTables.Dispose()
