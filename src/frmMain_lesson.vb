@@ -16,39 +16,39 @@ Public Class frmMain_lesson
     Private Sub InitializeTree()
         TreeView1.Nodes.Clear()
         Dim intType, intBook, intUnit, intLesson As Integer
-        Dim myTable1, myTable2, myTable3, myTable4 As DataTable
-        Dim [myClass] As New MainClass
-        [myClass].ConnectDb()
-        myTable2 = [myClass].GetTableBySql("Select * from 教材类型 Order by 顺序")
-        For intType = 0 To myTable2.Rows.Count - 1
-            TreeView1.Nodes.Add(New TreeNode(myTable2.Rows(intType).Item("名称")))
+        Dim dtType, dtBook, dtUnit, dtLesson As DataTable
+        Dim cls As New MainClass
+        cls.ConnectDb()
+        dtType = cls.GetTableBySql("Select * from 教材类型 Order by 顺序")
+        For intType = 0 To dtType.Rows.Count - 1
+            TreeView1.Nodes.Add(New TreeNode(dtType.Rows(intType).Item("名称")))
             ' The node is addressed by loop index. This holds because the collection was cleared
             ' and each Add appends in row order.
-            TreeView1.Nodes(intType).Tag = "Type:" & myTable2.Rows(intType).Item("Id")
-            myTable1 = [myClass].GetTableBySql("Select * from 课本 where 教材类型=" & myTable2.Rows(intType).Item("Id") & " Order by 顺序")
-            For intBook = 0 To myTable1.Rows.Count - 1
-                TreeView1.Nodes(intType).Nodes.Add(myTable1.Rows(intBook).Item("名称"))
-                TreeView1.Nodes(intType).Nodes(intBook).Tag = "Book:" & myTable1.Rows(intBook).Item("Id")
-                myTable3 = [myClass].GetTableBySql("Select * from 单元 where 课本=" & myTable1.Rows(intBook).Item("Id") & " Order by 顺序")
-                For intUnit = 0 To myTable3.Rows.Count - 1
-                    TreeView1.Nodes(intType).Nodes(intBook).Nodes.Add(myTable3.Rows(intUnit).Item("名称"))
-                    TreeView1.Nodes(intType).Nodes(intBook).Nodes(intUnit).Tag = "Unit:" & myTable3.Rows(intUnit).Item("Id")
-                    myTable4 = [myClass].GetTableBySql("Select * from View_单元课程 where 单元编号=" & myTable3.Rows(intUnit).Item("Id") & " Order by 顺序")
-                    For intLesson = 0 To myTable4.Rows.Count - 1
-                        TreeView1.Nodes(intType).Nodes(intBook).Nodes(intUnit).Nodes.Add(myTable4.Rows(intLesson).Item("课程"))
+            TreeView1.Nodes(intType).Tag = "Type:" & dtType.Rows(intType).Item("Id")
+            dtBook = cls.GetTableBySql("Select * from 课本 where 教材类型=" & dtType.Rows(intType).Item("Id") & " Order by 顺序")
+            For intBook = 0 To dtBook.Rows.Count - 1
+                TreeView1.Nodes(intType).Nodes.Add(dtBook.Rows(intBook).Item("名称"))
+                TreeView1.Nodes(intType).Nodes(intBook).Tag = "Book:" & dtBook.Rows(intBook).Item("Id")
+                dtUnit = cls.GetTableBySql("Select * from 单元 where 课本=" & dtBook.Rows(intBook).Item("Id") & " Order by 顺序")
+                For intUnit = 0 To dtUnit.Rows.Count - 1
+                    TreeView1.Nodes(intType).Nodes(intBook).Nodes.Add(dtUnit.Rows(intUnit).Item("名称"))
+                    TreeView1.Nodes(intType).Nodes(intBook).Nodes(intUnit).Tag = "Unit:" & dtUnit.Rows(intUnit).Item("Id")
+                    dtLesson = cls.GetTableBySql("Select * from View_单元课程 where 单元编号=" & dtUnit.Rows(intUnit).Item("Id") & " Order by 顺序")
+                    For intLesson = 0 To dtLesson.Rows.Count - 1
+                        TreeView1.Nodes(intType).Nodes(intBook).Nodes(intUnit).Nodes.Add(dtLesson.Rows(intLesson).Item("课程"))
                         ' Lesson tags carry the lesson id (课程编号), not the id of the 单元课程 link row.
-                        TreeView1.Nodes(intType).Nodes(intBook).Nodes(intUnit).Nodes(intLesson).Tag = "Lesson:" & myTable4.Rows(intLesson).Item("课程编号")
+                        TreeView1.Nodes(intType).Nodes(intBook).Nodes(intUnit).Nodes(intLesson).Tag = "Lesson:" & dtLesson.Rows(intLesson).Item("课程编号")
                     Next
-                    myTable4.Dispose()
+                    dtLesson.Dispose()
                 Next
-                myTable3.Dispose()
+                dtUnit.Dispose()
             Next
-            myTable1.Dispose()
+            dtBook.Dispose()
         Next
-        myTable2.Dispose()
+        dtType.Dispose()
         TreeView1.ExpandAll()
         TreeView1.Focus()
-        [myClass].CloseDb()
+        cls.CloseDb()
     End Sub
 
     ''' <summary>
@@ -93,11 +93,11 @@ Public Class frmMain_lesson
         btnDeleteLesson.Enabled = False
 
         Call InitializeTree()
-        Dim [myClass] As New MainClass
-        [myClass].ConnectDb()
+        Dim cls As New MainClass
+        cls.ConnectDb()
         ' The first row of a non-empty table is selected (binding does not do it under Mono), so the
         ' check below fails only when 课程 is empty.
-        ListBox1.DataSource = [myClass].GetTableBySql("Select * from 课程 Order by Id desc")
+        ListBox1.DataSource = cls.GetTableBySql("Select * from 课程 Order by Id desc")
         ListBox1.DisplayMember = "名称"
         ListBox1.ValueMember = "Id"
         If ListBox1.Items.Count > 0 Then ListBox1.SelectedIndex = 0
@@ -105,7 +105,7 @@ Public Class frmMain_lesson
             ' The stored 背景 file is tried first. If it is missing, the last three characters are
             ' replaced in turn with jpg, png and gif. Example: "a.bmp" is tried as "a.jpg", then
             ' "a.png", then "a.gif". If none exists, no picture is loaded.
-            strPicture = [myClass].FilePathRoot & "\PictureData\" & [myClass].GetSingleField("Select top 1 背景 from 课程 where Id=" & ListBox1.SelectedValue)
+            strPicture = cls.FilePathRoot & "\PictureData\" & cls.GetSingleField("Select top 1 背景 from 课程 where Id=" & ListBox1.SelectedValue)
             If Not File.Exists(strPicture) Then
                 strPicture = strPicture.Substring(0, strPicture.Length - 3) & "jpg"
                 If Not File.Exists(strPicture) Then
@@ -122,7 +122,7 @@ Public Class frmMain_lesson
 
             btnDeleteLesson.Enabled = True
         End If
-        [myClass].CloseDb()
+        cls.CloseDb()
     End Sub
 
     Private Sub btnOpenLessonEditer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenLessonEditer.Click
@@ -178,8 +178,8 @@ Public Class frmMain_lesson
         strTempTag = TreeView1.SelectedNode.Tag
         strNode = TreeView1.SelectedNode.Tag
         If (strTempTag.Substring(0, 4) = "Less" Or strTempTag.Substring(0, 4) = "Unit") And (ListBox1.SelectedIndex >= 0) Then
-            Dim [myClass] As New MainClass
-            [myClass].ConnectDb()
+            Dim cls As New MainClass
+            cls.ConnectDb()
             Dim strLesson As String = ListBox1.SelectedValue
             Dim strOrder As String
             If strTempTag.Substring(0, 4) = "Less" Then
@@ -191,19 +191,19 @@ Public Class frmMain_lesson
             End If
             For i As Integer = 0 To ListBox1.Items.Count - 1
                 ' The lookup prevents a second link row for the same unit and lesson.
-                If [myClass].GetSingleField("Select Id from 单元课程 where 单元=" & strUnitId & " and 课程=" & ListBox1.Items(i)("Id")) = "" Then
+                If cls.GetSingleField("Select Id from 单元课程 where 单元=" & strUnitId & " and 课程=" & ListBox1.Items(i)("Id")) = "" Then
                     ' The new lesson goes after the current last one. A non-numeric result,
                     ' meaning an empty unit, starts the order at 1.
-                    strOrder = [myClass].GetSingleField("Select top 1 顺序 from 单元课程 where 单元=" & strUnitId & " Order by 顺序 Desc")
+                    strOrder = cls.GetSingleField("Select top 1 顺序 from 单元课程 where 单元=" & strUnitId & " Order by 顺序 Desc")
                     If IsNumeric(strOrder) Then
                         strOrder = Convert.ToString(Convert.ToInt32(strOrder) + 1)
                     Else
                         strOrder = "1"
                     End If
-                    [myClass].boolExecuteSql("Insert into 单元课程(单元, 课程, 顺序) Values(" & strUnitId & ", " & ListBox1.Items(i)("Id") & ", " & strOrder & ")")
+                    cls.boolExecuteSql("Insert into 单元课程(单元, 课程, 顺序) Values(" & strUnitId & ", " & ListBox1.Items(i)("Id") & ", " & strOrder & ")")
                 End If
             Next
-            [myClass].CloseDb()
+            cls.CloseDb()
             ' InitializeTree clears every node, so the old selection is gone. The node is found
             ' again by its saved Tag, which stays valid across the rebuild.
             InitializeTree()
@@ -220,8 +220,8 @@ Public Class frmMain_lesson
         strTempTag = TreeView1.SelectedNode.Tag
         strNode = TreeView1.SelectedNode.Tag
         If (strTempTag.Substring(0, 4) = "Less" Or strTempTag.Substring(0, 4) = "Unit") And (ListBox1.SelectedIndex >= 0) Then
-            Dim [myClass] As New MainClass
-            [myClass].ConnectDb()
+            Dim cls As New MainClass
+            cls.ConnectDb()
             Dim strLesson As String = ListBox1.SelectedValue
             Dim strOrder As String
             If strTempTag.Substring(0, 4) = "Less" Then
@@ -230,17 +230,17 @@ Public Class frmMain_lesson
                 strUnitId = strTempTag.Replace("Unit:", "")
             End If
             ' The lookup prevents a second link row for the same unit and lesson.
-            If [myClass].GetSingleField("Select Id from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson) = "" Then
+            If cls.GetSingleField("Select Id from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson) = "" Then
                 ' The new lesson is appended at max+1, or at 1 when the unit has no lessons yet.
-                strOrder = [myClass].GetSingleField("Select top 1 顺序 from 单元课程 where 单元=" & strUnitId & " Order by 顺序 Desc")
+                strOrder = cls.GetSingleField("Select top 1 顺序 from 单元课程 where 单元=" & strUnitId & " Order by 顺序 Desc")
                 If IsNumeric(strOrder) Then
                     strOrder = Convert.ToString(Convert.ToInt32(strOrder) + 1)
                 Else
                     strOrder = "1"
                 End If
-                [myClass].boolExecuteSql("Insert into 单元课程(单元, 课程, 顺序) Values(" & strUnitId & ", " & strLesson & ", " & strOrder & ")")
+                cls.boolExecuteSql("Insert into 单元课程(单元, 课程, 顺序) Values(" & strUnitId & ", " & strLesson & ", " & strOrder & ")")
             End If
-            [myClass].CloseDb()
+            cls.CloseDb()
             InitializeTree()
             Dim oNode As TreeNode
             For Each oNode In TreeView1.Nodes
@@ -259,15 +259,15 @@ Public Class frmMain_lesson
         strTempTag = TreeView1.SelectedNode.Tag
         strNode = strTempTag
         If strTempTag.Substring(0, 4) = "Less" Then
-            Dim [myClass] As New MainClass
-            [myClass].ConnectDb()
+            Dim cls As New MainClass
+            cls.ConnectDb()
             Dim strLesson As String = strTempTag.Replace("Lesson:", "")
             Dim strUnitId As String = Convert.ToString(TreeView1.SelectedNode.Parent.Tag).Replace("Unit:", "")
-            Dim strOrder As String = [myClass].GetSingleField("Select 顺序 from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
-            Dim strNewSelect As String = [myClass].GetSingleField("Select top 1 课程 from 单元课程 where 单元=" & strUnitId & " and 顺序<" & strOrder & " Order by 顺序 desc")
+            Dim strOrder As String = cls.GetSingleField("Select 顺序 from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
+            Dim strNewSelect As String = cls.GetSingleField("Select top 1 课程 from 单元课程 where 单元=" & strUnitId & " and 顺序<" & strOrder & " Order by 顺序 desc")
             strNode = "Lesson:" & strNewSelect
             If strNewSelect = "" Then
-                strNewSelect = [myClass].GetSingleField("Select top 1 课程 from 单元课程 where 单元=" & strUnitId & " and 顺序>" & strOrder & " Order by 顺序 asc")
+                strNewSelect = cls.GetSingleField("Select top 1 课程 from 单元课程 where 单元=" & strUnitId & " and 顺序>" & strOrder & " Order by 顺序 asc")
                 strNode = "Lesson:" & strNewSelect
                 If strNewSelect = "" Then
                     strNewSelect = strUnitId
@@ -276,9 +276,9 @@ Public Class frmMain_lesson
             End If
             ' The shift happens before the delete, so later lessons move into the gap and orders
             ' stay contiguous. Example: removing order 2 of 1..4 leaves 1,2,3.
-            [myClass].boolExecuteSql("Update 单元课程 Set 顺序=顺序-1 where 单元=" & strUnitId & " and 顺序>" & strOrder)
-            [myClass].boolExecuteSql("Delete from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
-            [myClass].CloseDb()
+            cls.boolExecuteSql("Update 单元课程 Set 顺序=顺序-1 where 单元=" & strUnitId & " and 顺序>" & strOrder)
+            cls.boolExecuteSql("Delete from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
+            cls.CloseDb()
             InitializeTree()
             Dim oNode As TreeNode
             For Each oNode In TreeView1.Nodes
@@ -293,12 +293,12 @@ Public Class frmMain_lesson
         strTempTag = TreeView1.SelectedNode.Tag
         strNode = strTempTag
         If strTempTag.Substring(0, 4) = "Unit" Then
-            Dim [myClass] As New MainClass
-            [myClass].ConnectDb()
+            Dim cls As New MainClass
+            cls.ConnectDb()
             Dim strUnitId As String = strTempTag.Replace("Unit:", "")
             ' This removes only the unit's links to lessons. The 课程 rows themselves stay.
-            [myClass].boolExecuteSql("Delete from 单元课程 where 单元=" & strUnitId)
-            [myClass].CloseDb()
+            cls.boolExecuteSql("Delete from 单元课程 where 单元=" & strUnitId)
+            cls.CloseDb()
             InitializeTree()
             Dim oNode As TreeNode
             For Each oNode In TreeView1.Nodes
@@ -319,13 +319,13 @@ Public Class frmMain_lesson
         strNode = strTempTag
         If strTempTag.Substring(0, 4) = "Less" Then
             Dim strLesson As String = strTempTag.Replace("Lesson:", "")
-            Dim [myClass] As New MainClass
-            [myClass].ConnectDb()
+            Dim cls As New MainClass
+            cls.ConnectDb()
             Dim strUnitId As String = Convert.ToString(TreeView1.SelectedNode.Parent.Tag).Replace("Unit:", "")
-            Dim strOrder As String = [myClass].GetSingleField("Select 顺序 from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
-            [myClass].boolExecuteSql("Update 单元课程 Set 顺序=顺序+1 where 顺序<" & strOrder & " and 单元=" & strUnitId)
-            [myClass].boolExecuteSql("Update 单元课程 Set 顺序=1 where 单元=" & strUnitId & " and 课程=" & strLesson)
-            [myClass].CloseDb()
+            Dim strOrder As String = cls.GetSingleField("Select 顺序 from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
+            cls.boolExecuteSql("Update 单元课程 Set 顺序=顺序+1 where 顺序<" & strOrder & " and 单元=" & strUnitId)
+            cls.boolExecuteSql("Update 单元课程 Set 顺序=1 where 单元=" & strUnitId & " and 课程=" & strLesson)
+            cls.CloseDb()
             InitializeTree()
             Dim oNode As TreeNode
             For Each oNode In TreeView1.Nodes
@@ -345,20 +345,20 @@ Public Class frmMain_lesson
         strNode = strTempTag
         If strTempTag.Substring(0, 4) = "Less" Then
             Dim strLesson As String = strTempTag.Replace("Lesson:", "")
-            Dim [myClass] As New MainClass
-            [myClass].ConnectDb()
+            Dim cls As New MainClass
+            cls.ConnectDb()
             Dim strUnitId As String = Convert.ToString(TreeView1.SelectedNode.Parent.Tag).Replace("Unit:", "")
-            Dim strOrder As String = [myClass].GetSingleField("Select 顺序 from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
+            Dim strOrder As String = cls.GetSingleField("Select 顺序 from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
             ' The comparison is on text, so "1" marks the top. The order comes back as a string
             ' and is only parsed inside this branch.
             If strOrder <> "1" Then
-                Dim strSwapLessonKey As String = [myClass].GetSingleField("Select Id from 单元课程 where 单元=" & strUnitId & " and 顺序=" & Convert.ToString(Convert.ToInt32(strOrder) - 1))
-                [myClass].boolExecuteSql("Update 单元课程 Set 顺序=顺序+1 where Id=" & strSwapLessonKey)
+                Dim strSwapLessonKey As String = cls.GetSingleField("Select Id from 单元课程 where 单元=" & strUnitId & " and 顺序=" & Convert.ToString(Convert.ToInt32(strOrder) - 1))
+                cls.boolExecuteSql("Update 单元课程 Set 顺序=顺序+1 where Id=" & strSwapLessonKey)
                 ' The neighbour was picked by Id, so this row is picked by 课程. After the first
                 ' update both rows share the same 顺序, and a 顺序 filter here would match both.
-                [myClass].boolExecuteSql("Update 单元课程 Set 顺序=顺序-1 where 单元=" & strUnitId & " and 课程=" & strLesson)
+                cls.boolExecuteSql("Update 单元课程 Set 顺序=顺序-1 where 单元=" & strUnitId & " and 课程=" & strLesson)
             End If
-            [myClass].CloseDb()
+            cls.CloseDb()
             InitializeTree()
             Dim oNode As TreeNode
             For Each oNode In TreeView1.Nodes
@@ -373,20 +373,20 @@ Public Class frmMain_lesson
         strNode = strTempTag
         If strTempTag.Substring(0, 4) = "Less" Then
             Dim strLesson As String = strTempTag.Replace("Lesson:", "")
-            Dim [myClass] As New MainClass
-            [myClass].ConnectDb()
+            Dim cls As New MainClass
+            cls.ConnectDb()
             Dim strUnitId As String = Convert.ToString(TreeView1.SelectedNode.Parent.Tag).Replace("Unit:", "")
-            Dim strOrder As String = [myClass].GetSingleField("Select 顺序 from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
+            Dim strOrder As String = cls.GetSingleField("Select 顺序 from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
             ' The order is compared, as text, with the unit's highest order. Only the last lesson
             ' skips the swap.
-            If strOrder <> [myClass].GetSingleField("Select top 1 顺序 from 单元课程 where 单元=" & strUnitId & " Order by 顺序 desc") Then
-                Dim strSwapLessonKey As String = [myClass].GetSingleField("Select Id from 单元课程 where 单元=" & strUnitId & " and 顺序=" & Convert.ToString(Convert.ToInt32(strOrder) + 1))
-                [myClass].boolExecuteSql("Update 单元课程 Set 顺序=顺序-1 where Id=" & strSwapLessonKey)
+            If strOrder <> cls.GetSingleField("Select top 1 顺序 from 单元课程 where 单元=" & strUnitId & " Order by 顺序 desc") Then
+                Dim strSwapLessonKey As String = cls.GetSingleField("Select Id from 单元课程 where 单元=" & strUnitId & " and 顺序=" & Convert.ToString(Convert.ToInt32(strOrder) + 1))
+                cls.boolExecuteSql("Update 单元课程 Set 顺序=顺序-1 where Id=" & strSwapLessonKey)
                 ' Same as in btnMoveUp_Click: the neighbour was already moved by Id, so this row
                 ' is picked by 课程 and not by 顺序.
-                [myClass].boolExecuteSql("Update 单元课程 Set 顺序=顺序+1 where 单元=" & strUnitId & " and 课程=" & strLesson)
+                cls.boolExecuteSql("Update 单元课程 Set 顺序=顺序+1 where 单元=" & strUnitId & " and 课程=" & strLesson)
             End If
-            [myClass].CloseDb()
+            cls.CloseDb()
             InitializeTree()
             Dim oNode As TreeNode
             For Each oNode In TreeView1.Nodes
@@ -406,13 +406,13 @@ Public Class frmMain_lesson
         strNode = strTempTag
         If strTempTag.Substring(0, 4) = "Less" Then
             Dim strLesson As String = strTempTag.Replace("Lesson:", "")
-            Dim [myClass] As New MainClass
-            [myClass].ConnectDb()
+            Dim cls As New MainClass
+            cls.ConnectDb()
             Dim strUnitId As String = Convert.ToString(TreeView1.SelectedNode.Parent.Tag).Replace("Unit:", "")
-            Dim strOrder As String = [myClass].GetSingleField("Select 顺序 from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
-            [myClass].boolExecuteSql("Update 单元课程 Set 顺序=顺序-1 where 单元=" & strUnitId & " and 顺序>" & strOrder)
-            [myClass].boolExecuteSql("Update 单元课程 Set 顺序=" & [myClass].GetSingleField("Select Count(Id) from 单元课程 where 单元=" & strUnitId) & " where 单元=" & strUnitId & " and 课程=" & strLesson)
-            [myClass].CloseDb()
+            Dim strOrder As String = cls.GetSingleField("Select 顺序 from 单元课程 where 单元=" & strUnitId & " and 课程=" & strLesson)
+            cls.boolExecuteSql("Update 单元课程 Set 顺序=顺序-1 where 单元=" & strUnitId & " and 顺序>" & strOrder)
+            cls.boolExecuteSql("Update 单元课程 Set 顺序=" & cls.GetSingleField("Select Count(Id) from 单元课程 where 单元=" & strUnitId) & " where 单元=" & strUnitId & " and 课程=" & strLesson)
+            cls.CloseDb()
             InitializeTree()
             Dim oNode As TreeNode
             For Each oNode In TreeView1.Nodes
@@ -426,17 +426,17 @@ Public Class frmMain_lesson
         If MessageBox.Show("确实要删除吗？", "警告", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2, MessageBoxOptions.DefaultDesktopOnly) <> Windows.Forms.DialogResult.Yes Then Exit Sub
         If ListBox1.SelectedIndex >= 0 Then
             Dim strId As String = ListBox1.SelectedValue
-            Dim [myClass] As New MainClass
-            [myClass].ConnectDb()
+            Dim cls As New MainClass
+            cls.ConnectDb()
             ' This deletes the 课程 row itself and its places in units. The list and tree are
             ' reloaded afterwards.
-            Call RemoveFromUnits([myClass], strId)
-            [myClass].boolExecuteSql("Delete from 课程 where Id=" & strId)
-            ListBox1.DataSource = [myClass].GetTableBySql("Select * from 课程 Order by Id desc")
+            Call RemoveFromUnits(cls, strId)
+            cls.boolExecuteSql("Delete from 课程 where Id=" & strId)
+            ListBox1.DataSource = cls.GetTableBySql("Select * from 课程 Order by Id desc")
             ListBox1.DisplayMember = "名称"
             ListBox1.ValueMember = "Id"
             If ListBox1.SelectedIndex >= 0 Then
-                strPicture = [myClass].FilePathRoot & "\PictureData\" & [myClass].GetSingleField("Select top 1 背景 from 课程 where Id=" & ListBox1.SelectedValue)
+                strPicture = cls.FilePathRoot & "\PictureData\" & cls.GetSingleField("Select top 1 背景 from 课程 where Id=" & ListBox1.SelectedValue)
                 If Not File.Exists(strPicture) Then
                     strPicture = strPicture.Substring(0, strPicture.Length - 3) & "jpg"
                     If Not File.Exists(strPicture) Then
@@ -459,7 +459,7 @@ Public Class frmMain_lesson
                 PictureBox1.Image = Nothing
                 strPicture = ""
             End If
-            [myClass].CloseDb()
+            cls.CloseDb()
             Call InitializeTree()
         End If
 
@@ -477,9 +477,9 @@ Public Class frmMain_lesson
 
     Private Sub ListBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.Click
         If ListBox1.SelectedIndex >= 0 Then
-            Dim [myClass] As New MainClass
-            [myClass].ConnectDb()
-            strPicture = [myClass].FilePathRoot & "\PictureData\" & [myClass].GetSingleField("Select top 1 背景 from 课程 where Id=" & ListBox1.SelectedValue)
+            Dim cls As New MainClass
+            cls.ConnectDb()
+            strPicture = cls.FilePathRoot & "\PictureData\" & cls.GetSingleField("Select top 1 背景 from 课程 where Id=" & ListBox1.SelectedValue)
             If Not File.Exists(strPicture) Then
                 strPicture = strPicture.Substring(0, strPicture.Length - 3) & "jpg"
                 If Not File.Exists(strPicture) Then
@@ -496,19 +496,19 @@ Public Class frmMain_lesson
             End If
 
             btnDeleteLesson.Enabled = True
-            [myClass].CloseDb()
+            cls.CloseDb()
         End If
     End Sub
 
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
-        Dim [myClass] As New MainClass
-        [myClass].ConnectDb()
+        Dim cls As New MainClass
+        cls.ConnectDb()
         ' Ordered by Id descending, so the highest Id comes first. btnSortName_Click orders by 名称
         ' instead.
-        ListBox1.DataSource = [myClass].GetTableBySql("Select * from 课程 Order by Id desc")
+        ListBox1.DataSource = cls.GetTableBySql("Select * from 课程 Order by Id desc")
         ListBox1.DisplayMember = "名称"
         ListBox1.ValueMember = "Id"
-        [myClass].CloseDb()
+        cls.CloseDb()
     End Sub
 
     Private Sub btnZoom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnZoom.Click
@@ -527,12 +527,12 @@ Public Class frmMain_lesson
     End Sub
 
     Private Sub btnSortName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSortName.Click
-        Dim [myClass] As New MainClass
-        [myClass].ConnectDb()
-        ListBox1.DataSource = [myClass].GetTableBySql("Select * from 课程 Order by 名称 asc")
+        Dim cls As New MainClass
+        cls.ConnectDb()
+        ListBox1.DataSource = cls.GetTableBySql("Select * from 课程 Order by 名称 asc")
         ListBox1.DisplayMember = "名称"
         ListBox1.ValueMember = "Id"
-        [myClass].CloseDb()
+        cls.CloseDb()
     End Sub
 
 
@@ -548,16 +548,16 @@ Public Class frmMain_lesson
             Exit Sub
         End If
         If MessageBox.Show("确实要删除吗？", "警告", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, MessageBoxDefaultButton.Button2, MessageBoxOptions.DefaultDesktopOnly) <> Windows.Forms.DialogResult.Yes Then Exit Sub
-        Dim [myClass] As New MainClass
-        [myClass].ConnectDb()
+        Dim cls As New MainClass
+        cls.ConnectDb()
         For Each row As DataRowView In ListBox1.SelectedItems
-            Call RemoveFromUnits([myClass], row("Id"))
-            [myClass].boolExecuteSql("Delete from 课程 where Id=?", row("Id"))
+            Call RemoveFromUnits(cls, row("Id"))
+            cls.boolExecuteSql("Delete from 课程 where Id=?", row("Id"))
         Next
-        ListBox1.DataSource = [myClass].GetTableBySql("Select * from 课程 Order by Id desc")
+        ListBox1.DataSource = cls.GetTableBySql("Select * from 课程 Order by Id desc")
         ListBox1.DisplayMember = "名称"
         ListBox1.ValueMember = "Id"
-        [myClass].CloseDb()
+        cls.CloseDb()
         PictureBox1.Image = Nothing
         strPicture = ""
         Call InitializeTree()
@@ -566,11 +566,11 @@ Public Class frmMain_lesson
     ''' <summary>
     ''' Removes the lesson's places in units, closing each unit's gap as btnRemoveLesson_Click does.
     ''' </summary>
-    Private Sub RemoveFromUnits(ByVal [myClass] As MainClass, ByVal intLesson As Integer)
-        For Each row As DataRow In [myClass].GetTableBySql("Select 单元, 顺序 from 单元课程 where 课程=?", intLesson).Rows
-            [myClass].boolExecuteSql("Update 单元课程 Set 顺序=顺序-1 where 单元=? and 顺序>?", row("单元"), row("顺序"))
+    Private Sub RemoveFromUnits(ByVal cls As MainClass, ByVal intLesson As Integer)
+        For Each row As DataRow In cls.GetTableBySql("Select 单元, 顺序 from 单元课程 where 课程=?", intLesson).Rows
+            cls.boolExecuteSql("Update 单元课程 Set 顺序=顺序-1 where 单元=? and 顺序>?", row("单元"), row("顺序"))
         Next
-        [myClass].boolExecuteSql("Delete from 单元课程 where 课程=?", intLesson)
+        cls.boolExecuteSql("Delete from 单元课程 where 课程=?", intLesson)
     End Sub
 
     ''' <summary>
@@ -578,9 +578,9 @@ Public Class frmMain_lesson
     ''' value is left unchanged. Nothing happens when no picture is shown.
     ''' </summary>
     Private Sub Button_changebk_Click(sender As Object, e As EventArgs) Handles Button_changebk.Click
-        Dim [myClass] As MainClass
-        [myClass] = New MainClass
-        [myClass].ConnectDb()
+        Dim cls As MainClass
+        cls = New MainClass
+        cls.ConnectDb()
         Dim d As New OpenFileDialog
         Dim bytNew As Byte()
         d.Filter = "Jpeg或Png 格式图片文件|*.jpg;*png;*.gif"
@@ -597,7 +597,7 @@ Public Class frmMain_lesson
                     System.IO.File.Delete(strPicture)
                 Catch ex As Exception
                     MessageBox.Show(ex.ToString())
-                    [myClass].CloseDb()
+                    cls.CloseDb()
                     Exit Sub
                 End Try
                 ' The copy keeps the old file name, so the extension may not match the new file's
@@ -608,7 +608,7 @@ Public Class frmMain_lesson
         End If
 
 
-        [myClass].CloseDb()
+        cls.CloseDb()
     End Sub
 
     ''' <summary>
