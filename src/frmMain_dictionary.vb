@@ -97,7 +97,7 @@ Public Class frmMain_dictionary
     End Sub
 
 
-    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_dictionary_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim objDb As New MainClass
         objDb.ConnectDb()
         listWordList.DataSource = objDb.dtWordList("")
@@ -304,12 +304,9 @@ Public Class frmMain_dictionary
     End Sub
 
     Private Sub txtWord_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtWord.TextChanged
-        Dim temp As String
-
-        temp = txtWord.Text.Trim
         ' A space left after trimming marks a multi-word entry, so "look after" ticks 短语. Any
         ' change to the word resets a manual tick.
-        If temp.IndexOf(Space(1)) > 0 Then
+        If txtWord.Text.Trim.IndexOf(Space(1)) > 0 Then
             chkPhrase.Checked = True
         Else
             chkPhrase.Checked = False

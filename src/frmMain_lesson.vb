@@ -81,7 +81,7 @@ Public Class frmMain_lesson
     ''' Buttons that need a tree or list selection start disabled. AfterSelect and ListBox1_Click
     ''' enable them later.
     ''' </summary>
-    Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_lesson_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         btnAddAllLessons.Enabled = False
         btnAddLesson.Enabled = False
         btnRemoveAllLessons.Enabled = False
@@ -180,7 +180,6 @@ Public Class frmMain_lesson
         If (strTempTag.Substring(0, 4) = "Less" Or strTempTag.Substring(0, 4) = "Unit") And (ListBox1.SelectedIndex >= 0) Then
             Dim cls As New MainClass
             cls.ConnectDb()
-            Dim strLesson As String = ListBox1.SelectedValue
             Dim strOrder As String
             If strTempTag.Substring(0, 4) = "Less" Then
                 ' With a lesson selected, lessons are added to the unit that holds it. Its parent
