@@ -47,7 +47,6 @@ Public Class frmEditer
     ''' Outlines the repainted region in orange. The pen is disposed after every paint.
     ''' </summary>
     Private Sub DrawHotArea(ByVal sender As Object, ByVal e As PaintEventArgs)
-        Dim l As Label = sender
         Dim p As New Pen(Color.Orange, 3)
         e.Graphics.DrawRectangle(p, e.ClipRectangle.X, e.ClipRectangle.Y, e.ClipRectangle.Width - 1, e.ClipRectangle.Height - 1)
         p.Dispose()
@@ -69,7 +68,7 @@ Public Class frmEditer
         If GetHotAreaRecordId(l.Tag) <> 0 Then
             Dim cls As New MainClass
             cls.ConnectDb()
-            intAreaId = Convert.ToInt32(GetHotAreaRecordId(l.Tag))
+            intAreaId = GetHotAreaRecordId(l.Tag)
             Dim dt As DataTable = cls.GetTableBySql("Select * from 热点 where Id=" & GetHotAreaRecordId(l.Tag))
             TextBox6.Text = dt.Rows(0)("名称")
             ' The label's own geometry, which may differ from the record after a resize, is what
@@ -122,20 +121,20 @@ Public Class frmEditer
     ''' </summary>
     Private Sub ChangeHotAreaSize_Step2(ByVal sender As Object, ByVal e As MouseEventArgs)
         Dim l As Label = sender
-        Dim r1 As New Rectangle(0, 2, 2, l.Height - 4)
-        Dim r2 As New Rectangle(l.Width - 2, 2, 2, l.Height - 4)
-        Dim r3 As New Rectangle(2, 0, l.Width - 4, 2)
-        Dim r4 As New Rectangle(2, l.Height - 2, l.Width - 4, 2)
-        If r1.Contains(e.X, e.Y) Then
+        Dim rectLeft As New Rectangle(0, 2, 2, l.Height - 4)
+        Dim rectRight As New Rectangle(l.Width - 2, 2, 2, l.Height - 4)
+        Dim rectTop As New Rectangle(2, 0, l.Width - 4, 2)
+        Dim rectBottom As New Rectangle(2, l.Height - 2, l.Width - 4, 2)
+        If rectLeft.Contains(e.X, e.Y) Then
             Adjust = mPosition.left
             l.Cursor = Cursors.SizeWE
-        ElseIf r2.Contains(e.X, e.Y) Then
+        ElseIf rectRight.Contains(e.X, e.Y) Then
             Adjust = mPosition.right
             l.Cursor = Cursors.SizeWE
-        ElseIf r3.Contains(e.X, e.Y) Then
+        ElseIf rectTop.Contains(e.X, e.Y) Then
             Adjust = mPosition.top
             l.Cursor = Cursors.SizeNS
-        ElseIf r4.Contains(e.X, e.Y) Then
+        ElseIf rectBottom.Contains(e.X, e.Y) Then
             Adjust = mPosition.bottom
             l.Cursor = Cursors.SizeNS
         Else
@@ -152,24 +151,24 @@ Public Class frmEditer
     Private Sub ChangeHotAreaSize_Step3(ByVal sender As Object, ByVal e As MouseEventArgs)
 
         If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
-        Dim d As Integer
+        Dim intMovedY As Integer
         Dim l As Label = sender
-        Dim moveto As Integer
-        moveto = e.X - intOldX
-        d = e.Y - intOldY
+        Dim intMovedX As Integer
+        intMovedX = e.X - intOldX
+        intMovedY = e.Y - intOldY
         ' Adjust keeps the last edge the pointer passed over; pointing inside with no button held
         ' sets it to none, which moves nothing.
         Select Case Adjust
             Case mPosition.left
-                l.Left = l.Left + moveto
-                l.Width = l.Width - moveto
+                l.Left = l.Left + intMovedX
+                l.Width = l.Width - intMovedX
             Case mPosition.right
-                l.Width = l.Width + moveto
+                l.Width = l.Width + intMovedX
             Case mPosition.top
-                l.Top = l.Top + d
-                l.Height = l.Height - d
+                l.Top = l.Top + intMovedY
+                l.Height = l.Height - intMovedY
             Case mPosition.bottom
-                l.Height = l.Height + d
+                l.Height = l.Height + intMovedY
         End Select
         Label3.Text = l.Left & "," & l.Top & "; " & l.Width & "," & l.Height
     End Sub
@@ -178,8 +177,8 @@ Public Class frmEditer
         ' A drag must run more than 10 pixels right and down. Smaller drags, and drags up or to
         ' the left, create nothing.
         If intToX <= intFromX + 10 Or intToY <= intFromY + 10 Then Exit Sub
-        Dim Label1 As New Label
-        With Label1
+        Dim HotArea As New Label
+        With HotArea
             .Left = intFromX
             .Top = intFromY
             ' The end points are inclusive. A drag from x=100 to x=150 gives a width of 51.
@@ -196,23 +195,23 @@ Public Class frmEditer
         TextBox6.Text = "热点 " & intAreaIndex.ToString
 
         intAreaIndex += 1
-        Label3.Text = Label1.Left & "," & Label1.Top & "; " & Label1.Width & "," & Label1.Height
-        With Label1
-            PictureBox1.Controls.Add(Label1)
-            Label1.BringToFront()
-            AddHandler Label1.Paint, AddressOf DrawHotArea
-            AddHandler Label1.Click, AddressOf SetHotArea
-            AddHandler Label1.MouseDown, AddressOf ChangeHotAreaSize_Step1
-            AddHandler Label1.MouseMove, AddressOf ChangeHotAreaSize_Step2
-            AddHandler Label1.MouseUp, AddressOf ChangeHotAreaSize_Step3
-            myHotAreas.Add(Label1)
+        Label3.Text = HotArea.Left & "," & HotArea.Top & "; " & HotArea.Width & "," & HotArea.Height
+        With HotArea
+            PictureBox1.Controls.Add(HotArea)
+            HotArea.BringToFront()
+            AddHandler HotArea.Paint, AddressOf DrawHotArea
+            AddHandler HotArea.Click, AddressOf SetHotArea
+            AddHandler HotArea.MouseDown, AddressOf ChangeHotAreaSize_Step1
+            AddHandler HotArea.MouseMove, AddressOf ChangeHotAreaSize_Step2
+            AddHandler HotArea.MouseUp, AddressOf ChangeHotAreaSize_Step3
+            myHotAreas.Add(HotArea)
         End With
 
     End Sub
 
     Private Sub CreateHotArea(ByVal intLeft As Integer, ByVal intTop As Integer, ByVal intWidth As Integer, ByVal intHeight As Integer, ByVal strName As String, ByVal intId As Integer)
-        Dim Label1 As New Label
-        With Label1
+        Dim HotArea As New Label
+        With HotArea
             .Left = intLeft
             .Top = intTop
             .Width = intWidth
@@ -227,16 +226,16 @@ Public Class frmEditer
         ' Loaded areas also advance the counter, so the "create first" checks in Button1 and
         ' Button3 pass for a loaded lesson.
         intAreaIndex += 1
-        Label3.Text = Label1.Left & "," & Label1.Top & "; " & Label1.Width & "," & Label1.Height
-        With Label1
-            PictureBox1.Controls.Add(Label1)
-            Label1.BringToFront()
-            AddHandler Label1.Paint, AddressOf DrawHotArea
-            AddHandler Label1.Click, AddressOf SetHotArea
-            AddHandler Label1.MouseDown, AddressOf ChangeHotAreaSize_Step1
-            AddHandler Label1.MouseMove, AddressOf ChangeHotAreaSize_Step2
-            AddHandler Label1.MouseUp, AddressOf ChangeHotAreaSize_Step3
-            myHotAreas.Add(Label1)
+        Label3.Text = HotArea.Left & "," & HotArea.Top & "; " & HotArea.Width & "," & HotArea.Height
+        With HotArea
+            PictureBox1.Controls.Add(HotArea)
+            HotArea.BringToFront()
+            AddHandler HotArea.Paint, AddressOf DrawHotArea
+            AddHandler HotArea.Click, AddressOf SetHotArea
+            AddHandler HotArea.MouseDown, AddressOf ChangeHotAreaSize_Step1
+            AddHandler HotArea.MouseMove, AddressOf ChangeHotAreaSize_Step2
+            AddHandler HotArea.MouseUp, AddressOf ChangeHotAreaSize_Step3
+            myHotAreas.Add(HotArea)
         End With
 
     End Sub
@@ -438,7 +437,7 @@ Public Class frmEditer
             Exit Sub
         End If
         Dim cls As New MainClass
-        Dim intAreaIdX As String = ""
+        Dim strAreaId As String = ""
         cls.ConnectDb()
         Dim d As String() = Label3.Text.Split(";")
         Dim xy As String() = d(0).Trim.Split(",")
@@ -447,9 +446,9 @@ Public Class frmEditer
         ' an unsaved one is only taken off the picture.
         For Each lb As Label In myHotAreas
             If lb.Left.ToString = xy(0) And lb.Top.ToString = xy(1) And lb.Width.ToString = ht(0) And lb.Height.ToString = ht(1) Then
-                intAreaIdX = GetHotAreaRecordId(lb.Tag)
-                If intAreaIdX <> "" And intAreaIdX <> "0" Then
-                    cls.boolExecuteSql("Delete from 热点 where Id=" & intAreaIdX)
+                strAreaId = GetHotAreaRecordId(lb.Tag)
+                If strAreaId <> "" And strAreaId <> "0" Then
+                    cls.boolExecuteSql("Delete from 热点 where Id=" & strAreaId)
                     intAreaId = 0
                 End If
                 PictureBox1.Controls.Remove(lb)
@@ -519,9 +518,9 @@ Public Class frmEditer
             End If
             cls.CloseDb()
         Else
-            Dim cls2 As New MainClass
+            Dim cls As New MainClass
 
-            cls2.ConnectDb()
+            cls.ConnectDb()
             ' Name and background are added only when given, so an existing picture stays when no
             ' new one is picked.
             sql = "Update 课程 Set 有效=1"
@@ -533,8 +532,8 @@ Public Class frmEditer
             If Label14.Text = "请选择..." Then
                 strLessonFile = ""
             Else
-                strLessonFile = cls2.strRandomString & Label14.Text.Substring(Label14.Text.Length - 4, 4)
-                File.Copy(Label14.Text, cls2.FilePathRoot & "\PictureData\" & strLessonFile)
+                strLessonFile = cls.strRandomString & Label14.Text.Substring(Label14.Text.Length - 4, 4)
+                File.Copy(Label14.Text, cls.FilePathRoot & "\PictureData\" & strLessonFile)
                 sql &= ", 背景='" & strLessonFile & "'"
             End If
             If chkJump.Checked Then
@@ -548,14 +547,14 @@ Public Class frmEditer
                 sql &= ", 显示热点=0"
             End If
             sql &= " where Id=" & intLesson
-            If cls2.boolExecuteSql(sql) Then
+            If cls.boolExecuteSql(sql) Then
                 MessageBox.Show("保存课程成功。")
             Else
                 MessageBox.Show("保存课程失败。")
             End If
 
 
-            cls2.CloseDb()
+            cls.CloseDb()
         End If
     End Sub
 
@@ -564,10 +563,10 @@ Public Class frmEditer
     ''' during this session.
     ''' </summary>
     Private Sub frmEditer_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
-        Dim cls2 As New MainClass
-        cls2.ConnectDb()
-        cls2.boolExecuteSql("Delete from 课程 where 有效=0 or 有效 is null")
-        cls2.CloseDb()
+        Dim cls As New MainClass
+        cls.ConnectDb()
+        cls.boolExecuteSql("Delete from 课程 where 有效=0 or 有效 is null")
+        cls.CloseDb()
 
 
     End Sub
@@ -595,20 +594,20 @@ Public Class frmEditer
             l.Dispose()
         Next
         myHotAreas.Clear()
-        Dim cls2 As New MainClass
-        cls2.ConnectDb()
-        If Not cls2.boolExecuteSql("Insert into 课程(有效) Values(0)") Then
+        Dim cls As New MainClass
+        cls.ConnectDb()
+        If Not cls.boolExecuteSql("Insert into 课程(有效) Values(0)") Then
             MessageBox.Show("创建课程失败。")
-            cls2.CloseDb()
+            cls.CloseDb()
             Exit Sub
         End If
-        intLesson = Convert.ToInt32(cls2.GetSingleField("Select top 1 Id from 课程 Order by Id desc"))
+        intLesson = Convert.ToInt32(cls.GetSingleField("Select top 1 Id from 课程 Order by Id desc"))
 
-        ListBox1.DataSource = cls2.GetTableBySql("Select Id, 名称 from 热点 where 课程=" & intLesson)
+        ListBox1.DataSource = cls.GetTableBySql("Select Id, 名称 from 热点 where 课程=" & intLesson)
         ListBox1.DisplayMember = "名称"
         ListBox1.ValueMember = "Id"
 
-        cls2.CloseDb()
+        cls.CloseDb()
         Button2.Text = "保存"
     End Sub
 

@@ -41,7 +41,6 @@ Public Class frmZoom
         End If
     End Function
     Private Sub DrawHotArea(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
-        Dim I As Label = sender
         Dim Pen1 As Pen
         Pen1 = New Pen(Drawing.Color.Green, 3)
         e.Graphics.DrawRectangle(Pen1, e.ClipRectangle.X, e.ClipRectangle.Y, e.ClipRectangle.Width - 1, e.ClipRectangle.Height - 1)
@@ -250,12 +249,12 @@ Public Class frmZoom
 
     End Sub
 
-    Private Sub PictureBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picBackground.MouseDown
+    Private Sub picBackground_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picBackground.MouseDown
         intFromX = e.X
         intFromY = e.Y
     End Sub
 
-    Private Sub PictureBox1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picBackground.MouseUp
+    Private Sub picBackground_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picBackground.MouseUp
         intToX = e.X
         intToY = e.Y
         CreateHotArea()
