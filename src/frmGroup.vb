@@ -21,16 +21,7 @@ Public Class frmGroup
     ''' enables it. Then binds the types by 顺序 and the whole dictionary by word.
     ''' </summary>
     Private Sub frmGroup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim sql, BookId, UnitId As String
-        Dim LoadListbox As DataTable
-        Dim LoadListbox5 As DataTable
         Dim db As New MainClass
-
-
-        BookId = ""
-        UnitId = ""
-
-        sql = ""
 
         db.ConnectDb()
 
@@ -73,14 +64,11 @@ Public Class frmGroup
         Label7.Text = ""
         Label8.Text = ""
 
-        LoadListbox = db.GetTableBySql("Select * from 教材类型 Order by 顺序")
-
-        ListBox1.DataSource = LoadListbox
+        ListBox1.DataSource = db.GetTableBySql("Select * from 教材类型 Order by 顺序")
         ListBox1.DisplayMember = "名称"
         ListBox1.ValueMember = "Id"
 
-        LoadListbox5 = db.GetTableBySql("Select * from 词典 Order by 单词")
-        ListBox5.DataSource = LoadListbox5
+        ListBox5.DataSource = db.GetTableBySql("Select * from 词典 Order by 单词")
         ListBox5.DisplayMember = "单词"
         ListBox5.ValueMember = "Id"
 
@@ -99,12 +87,10 @@ Public Class frmGroup
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim db As MainClass
-        Dim SerialNumber, ParentGroup, Id As String
+        Dim SerialNumber As String
         Dim OrderId As Integer
 
         If TextBox1.Text.Trim <> "" Then
-            ParentGroup = ""
-            Id = ""
             SerialNumber = ""
 
 
@@ -487,7 +473,6 @@ Public Class frmGroup
 
             db.ConnectDb()
 
-            dt = New DataTable
             ' 顺序 and 封面 are read before the Delete below, because neither can be read once the row
             ' is gone. Rows(0) assumes the selected book still exists.
             dt = db.GetTableBySql("Select 顺序,封面 from 课本 where Id=" & ListBox2.SelectedValue)
@@ -634,12 +619,11 @@ Public Class frmGroup
     Private Sub ListBox2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox2.Click
         Dim db As MainClass
         Dim sql As String
-        Dim GroupId, BookId, UnitId As String
+        Dim BookId, UnitId As String
         Dim ConverName As String
 
 
         If ListBox2.SelectedIndex >= 0 Then
-            GroupId = ""
             BookId = ""
             UnitId = ""
 
@@ -658,8 +642,6 @@ Public Class frmGroup
             db = New MainClass
 
             db.ConnectDb()
-
-            GroupId = CStr(ListBox1.SelectedValue)
 
             ' pbCover
             If ListBox2.Items.Count > 0 Then
@@ -683,7 +665,7 @@ Public Class frmGroup
                 ' The display column is built in SQL from the name, a tab, then the order, e.g.
                 ' "Unit 2<tab>(顺序：3)". Other reloads of ListBox3 bind plain 名称, so the order shows
                 ' only after this query or Button15_Click_1.
-                sql = "Select *, 名称 + '" & Chr(9) & "' + '(顺序：' + CStr(顺序) + ')' as 显示名称 from 单元 where 课本=" + BookId + " Order by 顺序"
+                sql = "Select *, 名称 + '" & vbTab & "' + '(顺序：' + CStr(顺序) + ')' as 显示名称 from 单元 where 课本=" + BookId + " Order by 顺序"
                 ListBox3.DataSource = db.GetTableBySql(sql)
                 ListBox3.DisplayMember = "显示名称"
                 ListBox3.ValueMember = "Id"
@@ -901,12 +883,10 @@ Public Class frmGroup
 
     Private Sub ListBox3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox3.Click
         Dim db As MainClass
-        Dim BookId, UnitId, WordId As String
+        Dim UnitId As String
 
         If ListBox3.SelectedIndex >= 0 Then
 
-            WordId = ""
-            BookId = ""
             UnitId = ""
 
 
@@ -922,8 +902,6 @@ Public Class frmGroup
                 Button14.Enabled = True
             End If
             Button23.Enabled = True
-
-            BookId = CStr(ListBox2.SelectedValue)
 
             If ListBox3.Items.Count > 0 Then
                 intUnit = ListBox3.SelectedIndex
@@ -1134,7 +1112,7 @@ Public Class frmGroup
             db.boolExecuteSql("Update 单元 Set 顺序=" + txtOrder.Text + " where Id=" & ListBox3.SelectedValue)
 
             If ListBox2.Items.Count > 0 Then
-                ListBox3.DataSource = db.GetTableBySql("Select *, 名称 + '" & Chr(9) & "' + '(顺序：' + CStr(顺序) + ')' as 显示名称 from 单元 where 课本=" & ListBox2.SelectedValue & " Order by 顺序")
+                ListBox3.DataSource = db.GetTableBySql("Select *, 名称 + '" & vbTab & "' + '(顺序：' + CStr(顺序) + ')' as 显示名称 from 单元 where 课本=" & ListBox2.SelectedValue & " Order by 顺序")
                 ListBox3.DisplayMember = "显示名称"
                 ListBox3.ValueMember = "Id"
                 ' The list is rebuilt, so the previous position is selected again, even though the
