@@ -7,10 +7,10 @@ Public Class frmMain_dictionary
 
     Private Sub InitializeTree()
         Dim objDB As MainClass
-        Dim intLoop1 As Integer
-        Dim intLoop2 As Integer
-        Dim intLoop3 As Integer
-        Dim intLoop4 As Integer
+        Dim intType As Integer
+        Dim intBook As Integer
+        Dim intUnit As Integer
+        Dim intWord As Integer
         Dim dtType As DataTable
         Dim dtBook As DataTable
         Dim dtUnit As DataTable
@@ -19,27 +19,27 @@ Public Class frmMain_dictionary
         ' Each handler opens its own connection and closes it when done.
         objDB = New MainClass
         objDB.ConnectDb()
-        ' Clearing first keeps Nodes(intLoop1) and the nested indexes equal to the row indexes
+        ' Clearing first keeps Nodes(intType) and the nested indexes equal to the row indexes
         ' used below.
         TreeView1.Nodes.Clear()
         dtType = objDB.GetTableBySql("Select * from 教材类型 Order by 顺序")
-        For intLoop1 = 0 To dtType.Rows.Count - 1
-            TreeView1.Nodes.Add(New TreeNode(dtType.Rows(intLoop1).Item("名称")))
+        For intType = 0 To dtType.Rows.Count - 1
+            TreeView1.Nodes.Add(New TreeNode(dtType.Rows(intType).Item("名称")))
             ' Tags hold the node level and its database Id, for example "Unit:12". AfterSelect and
             ' btnAdd read the prefix, and FindNode matches the whole string.
-            TreeView1.Nodes(intLoop1).Tag = "Type:" & dtType.Rows(intLoop1).Item("Id")
-            dtBook = objDB.GetTableBySql("Select * from 课本 where 教材类型=" & dtType.Rows(intLoop1).Item("Id") & " Order by 顺序")
-            For intLoop2 = 0 To dtBook.Rows.Count - 1
-                TreeView1.Nodes(intLoop1).Nodes.Add(dtBook.Rows(intLoop2).Item("名称"))
-                TreeView1.Nodes(intLoop1).Nodes(intLoop2).Tag = "Book:" & dtBook.Rows(intLoop2).Item("Id")
-                dtUnit = objDB.GetTableBySql("Select * from 单元 where 课本=" & dtBook.Rows(intLoop2).Item("Id") & " Order by 顺序")
-                For intLoop3 = 0 To dtUnit.Rows.Count - 1
-                    TreeView1.Nodes(intLoop1).Nodes(intLoop2).Nodes.Add(dtUnit.Rows(intLoop3).Item("名称"))
-                    TreeView1.Nodes(intLoop1).Nodes(intLoop2).Nodes(intLoop3).Tag = "Unit:" & dtUnit.Rows(intLoop3).Item("Id")
-                    dtWord = objDB.GetTableBySql("Select * from View_单词 where 单元=" & dtUnit.Rows(intLoop3).Item("Id") & " Order by Id")
-                    For intLoop4 = 0 To dtWord.Rows.Count - 1
-                        TreeView1.Nodes(intLoop1).Nodes(intLoop2).Nodes(intLoop3).Nodes.Add(dtWord.Rows(intLoop4).Item("单词"))
-                        TreeView1.Nodes(intLoop1).Nodes(intLoop2).Nodes(intLoop3).Nodes(intLoop4).Tag = "Word:" & dtWord.Rows(intLoop4).Item("单词编号")
+            TreeView1.Nodes(intType).Tag = "Type:" & dtType.Rows(intType).Item("Id")
+            dtBook = objDB.GetTableBySql("Select * from 课本 where 教材类型=" & dtType.Rows(intType).Item("Id") & " Order by 顺序")
+            For intBook = 0 To dtBook.Rows.Count - 1
+                TreeView1.Nodes(intType).Nodes.Add(dtBook.Rows(intBook).Item("名称"))
+                TreeView1.Nodes(intType).Nodes(intBook).Tag = "Book:" & dtBook.Rows(intBook).Item("Id")
+                dtUnit = objDB.GetTableBySql("Select * from 单元 where 课本=" & dtBook.Rows(intBook).Item("Id") & " Order by 顺序")
+                For intUnit = 0 To dtUnit.Rows.Count - 1
+                    TreeView1.Nodes(intType).Nodes(intBook).Nodes.Add(dtUnit.Rows(intUnit).Item("名称"))
+                    TreeView1.Nodes(intType).Nodes(intBook).Nodes(intUnit).Tag = "Unit:" & dtUnit.Rows(intUnit).Item("Id")
+                    dtWord = objDB.GetTableBySql("Select * from View_单词 where 单元=" & dtUnit.Rows(intUnit).Item("Id") & " Order by Id")
+                    For intWord = 0 To dtWord.Rows.Count - 1
+                        TreeView1.Nodes(intType).Nodes(intBook).Nodes(intUnit).Nodes.Add(dtWord.Rows(intWord).Item("单词"))
+                        TreeView1.Nodes(intType).Nodes(intBook).Nodes(intUnit).Nodes(intWord).Tag = "Word:" & dtWord.Rows(intWord).Item("单词编号")
                     Next
                     dtWord.Dispose()
                 Next
